@@ -1,0 +1,51 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmFuel
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.tmrDraw = New System.Windows.Forms.Timer()
+        Me.pctDraw = New System.Windows.Forms.PictureBox()
+        Me.SuspendLayout()
+        '
+        'tmrDraw
+        '
+        Me.tmrDraw.Interval = 30
+        '
+        'pctDraw
+        '
+        Me.pctDraw.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.pctDraw.Location = New System.Drawing.Point(0, 0)
+        Me.pctDraw.Name = "pctDraw"
+        Me.pctDraw.Size = New System.Drawing.Size(240, 294)
+        '
+        'frmFuel
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(96.0!, 96.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Dpi
+        Me.AutoScroll = True
+        Me.ClientSize = New System.Drawing.Size(240, 294)
+        Me.Controls.Add(Me.pctDraw)
+        Me.Name = "frmFuel"
+        Me.Text = "BelbeNo's Fuel Blaster"
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents tmrDraw As System.Windows.Forms.Timer
+    Friend WithEvents pctDraw As System.Windows.Forms.PictureBox
+End Class

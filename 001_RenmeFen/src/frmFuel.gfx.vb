@@ -1,0 +1,610 @@
+Imports System.Drawing.Drawing2D
+Module mdlGraphics
+
+    Public NeedRefresh As Boolean
+    Public NeedRedraw As Boolean
+    Public BackBufferBitMap As Bitmap
+    Public BackBuffer As Graphics
+    Public InnerDrawSize As Size
+    Public MenuDrawSize As Size
+    Public ButtonDrawingRightSize As Size
+    Public ButtonDrawingBottomSize As Size
+    Public ButtonRightItemHeight As Integer
+    Public ButtonBottomItemWidth As Integer
+    Public GraphDrawingSize As Size
+    Public IconSize As Size
+    Public ObjectHeight(6) As Integer
+    Public MenuIconBitMap(6) As Bitmap
+    Public BufferBitMap(6) As Bitmap
+    Public BackBufferDrawBitMap As Bitmap
+    Public BackBufferDraw As Graphics
+    Public BackBufferMenuBitMap As Bitmap
+    Public BackBufferMenu As Graphics
+    Public MenuBitMap As Bitmap
+    Public MenuDraw As Graphics
+    Public MenuIcon As Graphics
+    Public Buffer As Graphics
+
+    Public ForegroundColor As Color = Color.White
+    Public BackgroundColor As Color = Color.Black
+    Public BlackDrawingPen As New Pen(ForegroundColor, 1)
+    Public BlackDrawingBrush As New SolidBrush(ForegroundColor)
+    Public WhiteDrawingPen As New Pen(BackgroundColor, 1)
+    Public WhiteDrawingBrush As New SolidBrush(BackgroundColor)
+
+    Private DimGrayDrawingPen As New Pen(Color.DimGray, 1)
+    Private DimGrayDrawingBrush As New SolidBrush(Color.DimGray)
+    Private BlueGraphDrawingPen As New Pen(Color.Blue, 1) 'Graphen
+    Private BlueGraphDrawingBrush As New SolidBrush(Color.Blue)
+    Private MagentaGraphDrawingPen As New Pen(Color.Magenta, 1)
+    Private MagentaGraphDrawingBrush As New SolidBrush(Color.Magenta)
+    Private RedGraphDrawingPen As New Pen(Color.Red, 1)
+    Private RedGraphDrawingBrush As New SolidBrush(Color.Red)
+    Private GreenGraphDrawingPen As New Pen(Color.Green, 1)
+    Private GreenGraphDrawingBrush As New SolidBrush(Color.Green)
+    Private OrangeGraphDrawingPen As New Pen(Color.Orange, 1)
+    Private OrangeGraphDrawingBrush As New SolidBrush(Color.Orange)
+
+    Private FPSDrawingBrush As New SolidBrush(Color.Red)
+    Private BackgroundDrawingBrush As New SolidBrush(Color.Red)
+    Private SkyBlueDrawingBrush As New SolidBrush(Color.SkyBlue)
+
+    Public ConstTempString As String
+
+    Private DrawingObjectRectangle As Rectangle
+    Private tempSize As SizeF
+    Public ConstTempSize As SizeF
+    Public EllapsedTime As Single
+    Public FrapsCount As Single
+    Public FPS As Single
+
+    Private Min As Integer
+    Private Max As Integer
+
+    Public DebugString As String
+
+
+    '----------- :: Ellapsed Time Update
+    Private timer_ As Long
+
+    Public Sub UpdateEllapsedTime()
+        ' The first call only seeds timer_ and leaves EllapsedTime at its previous value (0 at
+        ' start).
+        If timer_ = 0 Then
+            timer_ = Environment.TickCount
+        Else
+            ' Clamped to at least 1 ms, so two calls in the same tick still give a non-zero
+            ' elapsed time; the tick count is taken twice, so a tick passing between the reads is
+            ' not counted.
+            EllapsedTime = Math.Max(1, Environment.TickCount - timer_)
+            timer_ = Environment.TickCount
+        End If
+
+    End Sub
+    '--------- :: enden
+
+    Public Sub CreateBackBufferDraw() 'auszugebenen Buffer erstellen
+        ' Bitmap and Graphics are always created together, so when one exists the other does too.
+        If Not BackBufferDrawBitMap Is Nothing Then
+            BackBufferDrawBitMap.Dispose()
+            BackBufferDraw.Dispose()
+            BackBufferDrawBitMap = Nothing
+            BackBufferDraw = Nothing
+        End If
+        BackBufferDrawBitMap = New Bitmap(frmFuel.pctDraw.Width, frmFuel.pctDraw.Height) 'Zurücksetzen
+        BackBufferDraw = Graphics.FromImage(BackBufferDrawBitMap)
+
+    End Sub
+
+    Public Sub CreatePreBufferMenu() 'Menu Bufferwerte erstellen
+        If Not MenuBitMap Is Nothing Then
+            MenuBitMap.Dispose()
+            MenuDraw.Dispose()
+            MenuBitMap = Nothing
+            MenuDraw = Nothing
+        End If
+        ' Room for seven slots, each as wide as the larger of an even share of the bar and the
+        ' icon plus one pixel. Example: bar 240 wide, MenuItemCount 7, icon 48 gives max(35, 49) *
+        ' 7 = 343 pixels.
+        MenuBitMap = New Bitmap(CInt(Math.Max(Math.Ceiling(MenuDrawSize.Width / MenuItemCount), IconSize.Width + 1) * 7), MenuDrawSize.Height)
+        MenuDraw = Graphics.FromImage(MenuBitMap)
+        MenuDraw.Clear(BackgroundColor)
+    End Sub
+
+    Public Sub CreateBackBuffer() 'InnerDrawWindow Buffer erstellen
+        If Not BackBufferBitMap Is Nothing Then
+            BackBufferBitMap.Dispose()
+            BackBuffer.Dispose()
+            BackBufferBitMap = Nothing
+            BackBuffer = Nothing
+        End If
+        BackBufferBitMap = New Bitmap(InnerDrawSize.Width, Math.Max(ObjectHeight(CurrentLocation) * (ItemMax(CurrentLocation) + 1), InnerDrawSize.Height))
+        BackBuffer = Graphics.FromImage(BackBufferBitMap)
+
+    End Sub
+
+    ''' <summary>
+    ''' Buffer is one shared Graphics that always points at the bitmap of the most recent call, so
+    ''' each PreDraw routine must call this before drawing into Buffer.
+    ''' </summary>
+    Public Sub CreateOwnBackBuffer(ByVal ID As MenuLoc, ByVal Height As Integer) ' Variable InnerDrawFenster Buffer erstellen
+        If Not BufferBitMap(ID) Is Nothing Then
+            BufferBitMap(ID).Dispose()
+            Buffer.Dispose()
+            BufferBitMap(ID) = Nothing
+            Buffer = Nothing
+        End If
+        BufferBitMap(ID) = New Bitmap(InnerDrawSize.Width, Math.Max(Height, InnerDrawSize.Height))
+        Buffer = Graphics.FromImage(BufferBitMap(ID))
+        Buffer.Clear(BackgroundColor)
+
+    End Sub
+
+    Public Sub CreateBackBufferMenu() 'Buuton Draw Buffer erstellen
+        If Not BackBufferMenuBitMap Is Nothing Then
+            BackBufferMenuBitMap.Dispose()
+            BackBufferMenu.Dispose()
+            BackBufferMenuBitMap = Nothing
+            BackBufferMenu = Nothing
+        End If
+        BackBufferMenuBitMap = New Bitmap(MenuDrawSize.Width, MenuDrawSize.Height)
+        BackBufferMenu = Graphics.FromImage(BackBufferMenuBitMap)
+
+    End Sub
+
+    ''' <summary>
+    ''' MenuIcon is likewise shared and ends up on the last icon created; PreDrawIcons draws each
+    ''' icon straight after creating it.
+    ''' </summary>
+    Public Sub CreateBackBufferIcon(ByVal ID As Byte) ' Button Draw Buffer erstellen
+        If Not MenuIconBitMap(ID) Is Nothing Then
+            MenuIconBitMap(ID).Dispose()
+            MenuIcon.Dispose()
+            MenuIconBitMap(ID) = Nothing
+            MenuIcon = Nothing
+        End If
+        MenuIconBitMap(ID) = New Bitmap(IconSize.Width, IconSize.Height)
+        MenuIcon = Graphics.FromImage(MenuIconBitMap(ID))
+        MenuIcon.Clear(BackgroundColor)
+
+    End Sub
+
+    'Icons malen
+
+    Public Sub PreDrawIcons()
+        Dim str As String
+        Dim deltaX As Integer
+        ' Icons are square with a side equal to the menu bar height, 48 pixels times the Config(9)
+        ' scale, so Config(9) = 2 gives 96.
+        MenuDrawSize.Height = CInt(48 * Config(9))
+        IconSize.Height = MenuDrawSize.Height
+        IconSize.Width = MenuDrawSize.Height
+
+        Dim BlackBrush As New SolidBrush(ForegroundColor)
+        Dim BlackFat As New Pen(ForegroundColor, CSng(IconSize.Width / 16))
+        Dim BlackThin As New Pen(ForegroundColor, CSng(IconSize.Width / 32))
+
+        CreateBackBufferIcon(MenuLoc.Stats)
+        With MenuIcon
+            ' Theme image path is AppPath\gfx\<Config(10)>\<Config(10)>-MenuStats<height>.jpg. The
+            ' height is part of the name, so each scale needs its own file, and the image is drawn
+            ' at 0,0 without scaling. Without the file a vector icon is drawn in ForegroundColor.
+            str = AppPath & "\gfx\" & Config(10) & "\" & Config(10) & "-MenuStats" & IconSize.Height & ".jpg"
+            If IO.File.Exists(str) Then
+                .DrawImage(New Bitmap(str), 0, 0)
+            Else
+                .FillEllipse(BlackBrush, New Rectangle(CInt(IconSize.Width / 16), CInt(IconSize.Height / 16), CInt(7 * IconSize.Width / 8), CInt(7 * IconSize.Height / 8)))
+                .FillEllipse(New SolidBrush(BackgroundColor), New Rectangle(CInt(IconSize.Width / 8), CInt(IconSize.Height / 8), CInt(3 * IconSize.Width / 4), CInt(3 * IconSize.Height / 4)))
+                .DrawLine(BlackFat, 0, 0, IconSize.Width, IconSize.Height)
+            End If
+        End With
+
+        CreateBackBufferIcon(MenuLoc.Graph)
+        With MenuIcon
+            str = AppPath & "\gfx\" & Config(10) & "\" & Config(10) & "-MenuGraphs" & IconSize.Height & ".jpg"
+            If IO.File.Exists(str) Then
+                .DrawImage(New Bitmap(str), 0, 0)
+            Else
+                .DrawLine(BlackFat, CInt(IconSize.Width / 16), CInt(IconSize.Height / 16), CInt(IconSize.Width / 16), CInt(15 * IconSize.Height / 16))
+                .DrawLine(BlackFat, CInt(IconSize.Width / 16), CInt(15 * IconSize.Height / 16), CInt(15 * IconSize.Width / 16), CInt(15 * IconSize.Height / 16))
+                .DrawLine(BlackThin, CInt(IconSize.Width / 16), CInt(15 * IconSize.Height / 16), CInt(IconSize.Width / 4), CInt(IconSize.Height / 8))
+                .DrawLine(BlackThin, CInt(IconSize.Width / 4), CInt(IconSize.Height / 8), CInt(3 * IconSize.Width / 8), CInt(IconSize.Height / 2))
+                .DrawLine(BlackThin, CInt(3 * IconSize.Width / 8), CInt(IconSize.Height / 2), CInt(5 * IconSize.Width / 8), CInt(1 * IconSize.Height / 4))
+                .DrawLine(BlackThin, CInt(5 * IconSize.Width / 8), CInt(1 * IconSize.Height / 4), CInt(7 * IconSize.Width / 8), CInt(3 * IconSize.Height / 4))
+            End If
+        End With
+
+        CreateBackBufferIcon(MenuLoc.All)
+        With MenuIcon
+            str = AppPath & "\gfx\" & Config(10) & "\" & Config(10) & "-MenuList" & IconSize.Height & ".jpg"
+            If IO.File.Exists(str) Then
+                .DrawImage(New Bitmap(str), 0, 0)
+            Else
+                .DrawRectangle(BlackFat, CInt(IconSize.Width / 16), CInt(IconSize.Height / 16), CInt(15 * IconSize.Width / 16), CInt(15 * IconSize.Height / 16))
+
+                For deltaX = 1 To 4
+                    .DrawLine(BlackThin, CInt(3 * IconSize.Width / 16), CInt(deltaX * 3 * IconSize.Height / 16), CInt(13 * IconSize.Width / 16), CInt(deltaX * 3 * IconSize.Height / 16))
+                Next
+            End If
+        End With
+
+        CreateBackBufferIcon(MenuLoc.Add)
+        With MenuIcon
+            str = AppPath & "\gfx\" & Config(10) & "\" & Config(10) & "-MenuAdd" & IconSize.Height & ".jpg"
+            If IO.File.Exists(str) Then
+                .DrawImage(New Bitmap(str), 0, 0)
+            Else
+                .DrawLine(BlackFat, CInt(IconSize.Width / 16), CInt(IconSize.Height / 2), CInt(15 * IconSize.Width / 16), CInt(IconSize.Height / 2))
+                .DrawLine(BlackFat, CInt(IconSize.Width / 2), CInt(15 * IconSize.Height / 16), CInt(IconSize.Width / 2), CInt(IconSize.Height / 16))
+            End If
+        End With
+
+        CreateBackBufferIcon(MenuLoc.Config)
+        With MenuIcon
+            str = AppPath & "\gfx\" & Config(10) & "\" & Config(10) & "-MenuConfig" & IconSize.Height & ".jpg"
+            If IO.File.Exists(str) Then
+                .DrawImage(New Bitmap(str), 0, 0)
+            Else
+                Dim StringToMeasure As String = "C"
+                Dim StringMeasure As SizeF = .MeasureString(StringToMeasure, frmFuel.Font)
+                ' Scales the font so the letter fills 90% of the icon in its tighter direction.
+                ' Example: size 9 measuring 6 by 12 on a 48 icon gives min(72, 36) * 0.9 = 32.4.
+                Dim FontMeasure As New Font(frmFuel.Font.Name, Math.Min(frmFuel.Font.Size / StringMeasure.Width * IconSize.Width, frmFuel.Font.Size / StringMeasure.Height * IconSize.Height) * 0.9, FontStyle.Bold)
+                StringMeasure = .MeasureString(StringToMeasure, FontMeasure)
+                .DrawString(StringToMeasure, FontMeasure, BlackDrawingBrush, CSng(IconSize.Width / 2 - StringMeasure.Width / 2), CSng(IconSize.Height / 2 - StringMeasure.Height / 2))
+            End If
+        End With
+
+        CreateBackBufferIcon(MenuLoc.About)
+        With MenuIcon
+            str = AppPath & "\gfx\" & Config(10) & "\" & Config(10) & "-MenuHelp" & IconSize.Height & ".jpg"
+            If IO.File.Exists(str) Then
+                .DrawImage(New Bitmap(str), 0, 0)
+            Else
+                Dim StringToMeasure As String = "?"
+                Dim StringMeasure As SizeF = .MeasureString(StringToMeasure, frmFuel.Font)
+                Dim FontMeasure As New Font(frmFuel.Font.Name, Math.Min(frmFuel.Font.Size / StringMeasure.Width * IconSize.Width, frmFuel.Font.Size / StringMeasure.Height * IconSize.Height) * 0.9, FontStyle.Bold)
+                StringMeasure = .MeasureString(StringToMeasure, FontMeasure)
+                .DrawString(StringToMeasure, FontMeasure, BlackDrawingBrush, CSng(IconSize.Width / 2 - StringMeasure.Width / 2), CSng(IconSize.Height / 2 - StringMeasure.Height / 2))
+            End If
+        End With
+
+        CreateBackBufferIcon(MenuLoc.EndMenu)
+        With MenuIcon
+            str = AppPath & "\gfx\" & Config(10) & "\" & Config(10) & "-MenuExit" & IconSize.Height & ".jpg"
+            If IO.File.Exists(str) Then
+                .DrawImage(New Bitmap(str), 0, 0)
+            Else
+                .DrawLine(BlackFat, CInt(IconSize.Width / 16), CInt(IconSize.Height / 16), CInt(15 * IconSize.Width / 16), CInt(15 * IconSize.Height / 16))
+                .DrawLine(BlackFat, CInt(IconSize.Width / 16), CInt(15 * IconSize.Height / 16), CInt(15 * IconSize.Width / 16), CInt(IconSize.Height / 16))
+            End If
+        End With
+
+    End Sub
+
+    Public Sub PreDrawMenu() 'Menu vormalen
+        Dim deltaX As Integer
+        CreatePreBufferMenu()
+
+        'alle 7 Icons malen
+
+        For deltaX = 0 To MenuItemCount - 1
+            ' Slot width is the larger of the even share and the icon width; when the share is
+            ' wider, the icon is centred in it. Example: 240 / 7 = 34.3 is below 48, so the slots
+            ' are 48 apart with no offset.
+            MenuDraw.DrawImage(MenuIconBitMap(deltaX), CInt(deltaX * Math.Max(MenuDrawSize.Width / MenuItemCount, IconSize.Width) + Math.Max(MenuDrawSize.Width / MenuItemCount - IconSize.Width, 0) / 2), 0)
+        Next
+
+    End Sub
+
+    Public Sub DrawMenu() 'Menu auf Buffer malen.
+
+        ' Scrolls the icon strip in proportion to the selection: the first item gives 0 and the
+        ' last shifts the strip fully left. Example: 7 icons of 48 on a 240 bar leave an overflow
+        ' of 96, so location 3 gives -48. MenuItemCount must be at least 2 or this divides by
+        ' zero.
+        Dim CurrentX As Integer = CInt(-CurrentLocation / (MenuItemCount - 1) * (Math.Max(MenuDrawSize.Width, IconSize.Width * MenuItemCount) - MenuDrawSize.Width))
+
+        CreateBackBufferMenu()
+
+        'alle 7 Icons malen
+
+        BackBufferMenu.DrawImage(MenuBitMap, CurrentX, 0)
+        ' Frames the selected slot at the same x spacing PreDrawMenu used; the pen is an eighth of
+        ' the bar height thick.
+        BackBufferMenu.DrawRectangle(New Pen(Color.Gray, CSng(MenuDrawSize.Height / 8)), CInt(CurrentX + Math.Max(MenuDrawSize.Width / MenuItemCount, IconSize.Width) * CurrentLocation), 0, CInt(Math.Max(MenuDrawSize.Width / MenuItemCount, IconSize.Width + 1)), MenuDrawSize.Height)
+
+    End Sub
+
+#Region "String to RGB"
+    Public Function Hex2RGB(ByVal HexColor As String) As Color
+        HexColor = Replace(HexColor, "#", "")
+        ' Reads RRGGBB after an optional '#', and the alpha is always opaque. Two hex digits per
+        ' channel keep every value within 0 to 255.
+        Return Color.FromArgb(Val("&H" & Mid(HexColor, 1, 2)), Val("&H" & Mid(HexColor, 3, 2)), Val("&H" & Mid(HexColor, 5, 2)))
+
+    End Function
+#End Region
+
+#Region "Predrawing"
+
+    Public Sub PreDraw()
+        ' The pen and brush fields were built with white and black when the module loaded, so they
+        ' are rebuilt here after the colours are read; everything drawn below depends on this
+        ' order.
+        ForegroundColor = Hex2RGB(Config(6))
+        BackgroundColor = Hex2RGB(Config(7))
+
+        BlackDrawingPen = New Pen(ForegroundColor, 1)
+        BlackDrawingBrush = New SolidBrush(ForegroundColor)
+        WhiteDrawingPen = New Pen(BackgroundColor, 1)
+        WhiteDrawingBrush = New SolidBrush(BackgroundColor)
+
+        ' Draws MenuIconBitMap into the strip, so PreDrawIcons must already have run. The icons
+        ' keep the colours they were drawn with until PreDrawIcons runs again.
+        PreDrawMenu()
+        PreDrawStats()
+        PreDrawGraphs()
+        PreDrawAll()
+        PreDrawAdd(False)
+        PreDrawConfig()
+        PreDrawAbout()
+        PreDrawEndMenu()
+
+    End Sub
+
+    Public Sub PreDrawStats()
+        CreateOwnBackBuffer(MenuLoc.Stats, StatTextSize.Height)
+        'InnerDraw 
+        Buffer.DrawString(StatText, frmFuel.Font, BlackDrawingBrush, 2, FontLineHeight * 2)
+
+        Dim TextSize As SizeF
+        Dim LineLength As Integer
+        Dim deltaX As Integer
+        Dim deltaY As Integer
+        ' The first and last rows are headings. A row whose first cell is empty has no total
+        ' column.
+        Dim StringArray(,) As String = New String(,) {{"All", "Avr.", "Min", "Max"}, _
+           {Stats.All.KiloMeters, Stats.Average.KiloMeters, Stats.MinMax.Min.KiloMeters, Stats.MinMax.Max.KiloMeters}, _
+           {Stats.All.FuelAmount, Stats.Average.FuelAmount, Stats.MinMax.Min.FuelAmount, Stats.MinMax.Max.FuelAmount}, _
+           {Stats.All.PriceAmount, Stats.Average.PriceAmount, Stats.MinMax.Min.PriceAmount, Stats.MinMax.Max.PriceAmount}, _
+           {"", Stats.Average.PricePerLiter, Stats.MinMax.Min.PricePerLiter, Stats.MinMax.Max.PricePerLiter}, _
+           {"", Stats.Average.ConsumptionPer100, Stats.MinMax.Min.ConsumptionPer100, Stats.MinMax.Max.ConsumptionPer100}, _
+           {"", Stats.Average.MilesPerGallon, Stats.MinMax.Min.MilesPerGallon, Stats.MinMax.Max.MilesPerGallon}, _
+           {Stats.All.TimeLength & "d", Stats.Average.TimeDiff & "d", Stats.MinMax.Min.TimeDiff & "d", Stats.MinMax.Max.TimeDiff & "d"}, _
+           {"", Stats.Average.LeftKiloMeters, Stats.MinMax.Min.LeftKiloMeters, Stats.MinMax.Max.LeftKiloMeters}, _
+           {"", Stats.Average.LeftFuelAmount, Stats.MinMax.Min.LeftFuelAmount, Stats.MinMax.Max.LeftFuelAmount}, _
+           {"", Stats.Average.LeftTimeLength & "d", Stats.MinMax.Min.LeftTimeLength & "d", Stats.MinMax.Max.LeftTimeLength & "d"}, _
+           {"All", "Avr.", "Min", "Max"}}
+
+
+        For deltaY = 0 To StringArray.GetLength(0) - 1
+            For deltaX = 0 To StringArray.GetLength(1) - 1
+                TextSize = Buffer.MeasureString(StringArray(deltaY, deltaX), frmFuel.Font)
+                ' The table starts at x0 = StatTextSize.Width + 4 * Config(9) and splits the rest
+                ' into four columns of w = (InnerDrawSize.Width - x0) / 4. Each text is centred at
+                ' x0 + w * (deltaX + 0.5). Example: width 240, label width 100, scale 1 give x0 =
+                ' 104 and w = 34, so column 1 is centred at 155.
+                LineLength = CInt((StatTextSize.Width + 4 * Config(9) + (InnerDrawSize.Width - StatTextSize.Width - 4 * Config(9)) / 4 * (deltaX + 1) - (StatTextSize.Width + 4 * Config(9) + (InnerDrawSize.Width - StatTextSize.Width - 4 * Config(9)) / 4 * deltaX)) / 2 + (StatTextSize.Width + 4 * Config(9) + (InnerDrawSize.Width - StatTextSize.Width - 4 * Config(9)) / 4 * deltaX) - TextSize.Width / 2)
+                Buffer.DrawString(StringArray(deltaY, deltaX), frmFuel.Font, BlackDrawingBrush, LineLength, 2 + (deltaY * FontLineHeight * 2))
+
+            Next
+        Next
+
+        'Linie zwischen den Zeilen
+        For deltaY = 1 To StringArray.GetLength(0) - 1
+            ' Separators sit half a line above each row, which are two line heights apart.
+            Buffer.DrawLine(BlackDrawingPen, CInt(2 * Config(9)), CInt(FontLineHeight * 2 * deltaY - FontLineHeight / 2), CInt(InnerDrawSize.Width - 2 * Config(9)), CInt(FontLineHeight * 2 * deltaY - FontLineHeight / 2))
+        Next
+
+        'Liniien vor der Zahl
+        For deltaX = 0 To StringArray.GetLength(1) - 1
+            Buffer.DrawLine(BlackDrawingPen, CInt(StatTextSize.Width + 4 * Config(9) + (InnerDrawSize.Width - StatTextSize.Width - 4 * Config(9)) / 4 * deltaX), CInt(2 * Config(9)), CInt(StatTextSize.Width + 4 * Config(9) + (InnerDrawSize.Width - StatTextSize.Width - 4 * Config(9)) / 4 * deltaX), CInt(StatTextSize.Height + 2 * Config(9)))
+        Next
+    End Sub
+
+    Public Sub PreDrawGraphs()
+        CreateOwnBackBuffer(MenuLoc.Graph, InnerDrawSize.Height)
+        Dim deltaX As Integer
+        Dim deltaY As Integer
+        Dim ButtonID As Integer
+        Dim GraphDrawPen(4) As Pen
+        Dim ItemWidth As SizeF
+        Dim HeightPerKiloMeter As Double
+        Dim RightPos As Double
+        Dim AverageValue As Double
+        Dim GraphTextBrush As SolidBrush
+        Dim OldPosition(1) As Double
+
+        deltaY = 0 'An der ersten Zeile zu zeichnen fangen
+        GraphDrawPen(0) = RedGraphDrawingPen
+        GraphDrawPen(1) = BlueGraphDrawingPen
+        GraphDrawPen(2) = OrangeGraphDrawingPen
+        GraphDrawPen(3) = GreenGraphDrawingPen
+        GraphDrawPen(4) = MagentaGraphDrawingPen
+
+        ' A value of 0, or one past the data, means all entries: MaxGraphItems counts segments, so
+        ' it is FuelList.Length - 1. With one or no entries it ends at 0 or -1 and the plot below
+        ' is skipped.
+        If MaxGraphItems = 0 Or MaxGraphItems >= FuelList.Length Then MaxGraphItems = FuelList.Length - 1
+
+
+        ButtonDrawingRightSize.Width = (36 * Config(9))
+        ButtonDrawingBottomSize.Height = (36 * Config(9))
+
+        GraphDrawingSize.Width = InnerDrawSize.Width - ButtonDrawingRightSize.Width
+        GraphDrawingSize.Height = InnerDrawSize.Height - ButtonDrawingBottomSize.Height
+        ' When the plot is taller than wide, the right buttons span only the plot height and the
+        ' bottom row the full width. Otherwise the right column takes the full height and the
+        ' bottom row only the plot width.
+        If GraphDrawingSize.Height > GraphDrawingSize.Width Then
+            ButtonDrawingRightSize.Height = (GraphDrawingSize.Height) - 2 * Config(9)
+            ButtonDrawingBottomSize.Width = InnerDrawSize.Width
+        Else
+            ButtonDrawingRightSize.Height = InnerDrawSize.Height
+            ButtonDrawingBottomSize.Width = GraphDrawingSize.Width - 2 * Config(9)
+        End If
+        ' Five buttons on each side split the space evenly.
+        ButtonRightItemHeight = CInt(ButtonDrawingRightSize.Height / 5)
+        ButtonBottomItemWidth = CInt(ButtonDrawingBottomSize.Width / 5)
+        For ButtonID = 0 To 4 'All Lines through 
+
+            ' The selected count is drawn outlined and the rest filled with text in the background
+            ' colour. The fifth button stands for all entries when MaxGraphItems equals
+            ' ItemMax(2).
+            If (VisibleCountArray(ButtonID, 0) = MaxGraphItems And MaxGraphItems <> ItemMax(2)) Or ButtonID = 4 And MaxGraphItems = ItemMax(2) Then
+                Buffer.DrawRectangle(BlackDrawingPen, GraphDrawingSize.Width, CInt(ButtonID * ButtonRightItemHeight + 2 * Config(9)), CInt(ButtonDrawingRightSize.Width - 2 * Config(9)), CInt(ButtonRightItemHeight - 4 * Config(9)))
+                GraphTextBrush = BlackDrawingBrush
+            Else
+
+                Buffer.FillRectangle(BlackDrawingBrush, GraphDrawingSize.Width, CInt(ButtonID * ButtonRightItemHeight + 2 * Config(9)), CInt(ButtonDrawingRightSize.Width - 2 * Config(9)), CInt(ButtonRightItemHeight - 4 * Config(9)))
+                GraphTextBrush = WhiteDrawingBrush
+            End If
+            Buffer.DrawString(VisibleCountArray(ButtonID, 1), frmFuel.Font, GraphTextBrush, CSng(GraphDrawingSize.Width + ButtonDrawingRightSize.Width / 2 - VisibleCountSize(ButtonID).Width / 2), CSng(ButtonID * ButtonRightItemHeight + ButtonRightItemHeight / 2 - VisibleCountSize(ButtonID).Height / 2))
+            ' A shown series has an outlined toggle; a hidden one has a filled toggle.
+            If ShowGraph(ButtonID) = True Then
+                Buffer.DrawRectangle(BlackDrawingPen, CInt(ButtonID * ButtonBottomItemWidth + 1 * Config(9)), CInt(GraphDrawingSize.Height), CInt(ButtonBottomItemWidth - 2 * Config(9)), CInt(ButtonDrawingBottomSize.Width - 1 * Config(9)))
+                GraphTextBrush = BlackDrawingBrush
+            Else
+
+                Buffer.FillRectangle(BlackDrawingBrush, CInt(ButtonID * ButtonBottomItemWidth + 1 * Config(9)), CInt(GraphDrawingSize.Height), CInt(ButtonBottomItemWidth - 2 * Config(9)), CInt(ButtonDrawingBottomSize.Width - 1 * Config(9)))
+                GraphTextBrush = WhiteDrawingBrush
+            End If
+
+            ' Two rings in the series colour act as its legend mark.
+            Buffer.DrawEllipse(GraphDrawPen(ButtonID), CInt(ButtonID * ButtonBottomItemWidth + 4 * Config(9)), CInt(GraphDrawingSize.Height + 4 * Config(9)), CInt(4 * Config(9)), CInt(4 * Config(9)))
+            Buffer.DrawEllipse(GraphDrawPen(ButtonID), CInt(ButtonID * ButtonBottomItemWidth + 5 * Config(9)), CInt(GraphDrawingSize.Height + 5 * Config(9)), CInt(2 * Config(9)), CInt(2 * Config(9)))
+            Buffer.DrawString(VisibleGraphArray(ButtonID), frmFuel.Font, GraphTextBrush, CSng(ButtonID * ButtonBottomItemWidth + ButtonBottomItemWidth / 2 - VisibleGraphSize(ButtonID).Width / 2), CSng(GraphDrawingSize.Height + ButtonDrawingBottomSize.Height / 2 - VisibleGraphSize(ButtonID).Height / 2))
+        Next
+        ' Cleared after the buttons, so the plot area is blank whatever the button loop left
+        ' there.
+        Buffer.FillRectangle(WhiteDrawingBrush, 0, 0, GraphDrawingSize.Width, GraphDrawingSize.Height)
+        ' Axes are inset 12 * Config(9) from the left and bottom, and the lines stop 6 * Config(9)
+        ' short of the edges.
+        Buffer.DrawLine(BlackDrawingPen, CInt(6 * Config(9)), CInt(deltaY * GraphDrawingSize.Height + GraphDrawingSize.Height - 12 * Config(9)), CInt(GraphDrawingSize.Width - 12 * Config(9)), CInt(deltaY * GraphDrawingSize.Height + GraphDrawingSize.Height - 12 * Config(9)))
+        Buffer.DrawLine(BlackDrawingPen, CInt(12 * Config(9)), CInt(deltaY * GraphDrawingSize.Height + 6 * Config(9)), CInt(12 * Config(9)), CInt(deltaY * GraphDrawingSize.Height + GraphDrawingSize.Height - 6 * Config(9)))
+        If MaxGraphItems > 0 Then
+            ' Point i sits at 12 * Config(9) + i * step with step = (width - 24 * Config(9)) /
+            ' MaxGraphItems. Example: width 204, scale 1 and 9 items give 20 pixels per point.
+            ItemWidth.Width = CSng((GraphDrawingSize.Width - 24 * Config(9)) / MaxGraphItems)
+            ItemWidth.Height = CSng(GraphDrawingSize.Height - 24 * Config(9))
+            ' Each series is scaled to its own maximum so that it fills the plot height. The floor
+            ' keeps a zero maximum from dividing by zero. Example: maximum 600 km on a 196-pixel
+            ' plot gives 0.327 px per km, so 300 km sits 98 pixels up.
+            HeightPerKiloMeter = ItemWidth.Height / Math.Max(0.01, Stats.MinMax.Max.KiloMeters)
+            ' Each pass draws the segment from entry deltaX back to deltaX - 1, so entries 0 to
+            ' MaxGraphItems are used.
+            For deltaX = MaxGraphItems To 1 Step -1
+
+                Buffer.DrawLine(DimGrayDrawingPen, CInt(deltaX * ItemWidth.Width + 12 * Config(9)), CInt(deltaY * GraphDrawingSize.Height + 6 * Config(9)), CInt(deltaX * ItemWidth.Width + 12 * Config(9)), CInt(deltaY * GraphDrawingSize.Height + GraphDrawingSize.Height - 6 * Config(9)))
+                If ShowGraph(0) = True Then
+                    HeightPerKiloMeter = ItemWidth.Height / Math.Max(0.01, Stats.MinMax.Max.KiloMeters)
+                    Buffer.DrawLine(GraphDrawPen(0), CInt(deltaX * ItemWidth.Width + 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX).KiloMeters * HeightPerKiloMeter - 12 * Config(9)), CInt((deltaX - 1) * ItemWidth.Width + 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX - 1).KiloMeters * HeightPerKiloMeter - 12 * Config(9)))
+                    ' The series have different scales, so an average line is drawn only when this
+                    ' series is the only one shown.
+                    If ((ShowGraph(1) = False And ShowGraph(2) = False) And (ShowGraph(3) = False And ShowGraph(4) = False)) Then Buffer.DrawLine(GraphDrawPen(0), 12, CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.KiloMeters * HeightPerKiloMeter - 12 * Config(9)), CInt(GraphDrawingSize.Width - 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.KiloMeters * HeightPerKiloMeter - 12 * Config(9)))
+                End If
+                If ShowGraph(1) = True Then
+                    HeightPerKiloMeter = ItemWidth.Height / Math.Max(0.01, Stats.MinMax.Max.FuelAmount)
+                    Buffer.DrawLine(GraphDrawPen(1), CInt(deltaX * ItemWidth.Width + 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX).FuelAmount * HeightPerKiloMeter - 12 * Config(9)), CInt((deltaX - 1) * ItemWidth.Width + 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX - 1).FuelAmount * HeightPerKiloMeter - 12 * Config(9)))
+                    If ((ShowGraph(0) = False And ShowGraph(2) = False) And (ShowGraph(3) = False And ShowGraph(4) = False)) Then Buffer.DrawLine(GraphDrawPen(1), 12, CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.FuelAmount * HeightPerKiloMeter - 12 * Config(9)), CInt(GraphDrawingSize.Width - 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.FuelAmount * HeightPerKiloMeter - 12 * Config(9)))
+                End If
+
+                If ShowGraph(2) = True Then
+                    ' The price series uses a floor of 0.001 rather than 0.01.
+                    HeightPerKiloMeter = ItemWidth.Height / Math.Max(0.001, Stats.MinMax.Max.PricePerLiter)
+                    Buffer.DrawLine(GraphDrawPen(2), CInt(deltaX * ItemWidth.Width + 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX).PricePerLiter * HeightPerKiloMeter - 12 * Config(9)), CInt((deltaX - 1) * ItemWidth.Width + 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX - 1).PricePerLiter * HeightPerKiloMeter - 12 * Config(9)))
+                    If ((ShowGraph(1) = False And ShowGraph(0) = False) And (ShowGraph(3) = False And ShowGraph(4) = False)) Then Buffer.DrawLine(GraphDrawPen(2), 12, CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.PricePerLiter * HeightPerKiloMeter - 12 * Config(9)), CInt(GraphDrawingSize.Width - 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.PricePerLiter * HeightPerKiloMeter - 12 * Config(9)))
+                End If
+                If ShowGraph(3) = True Then
+                    HeightPerKiloMeter = ItemWidth.Height / Math.Max(0.01, Stats.MinMax.Max.TimeDiff)
+                    Buffer.DrawLine(GraphDrawPen(3), CInt(deltaX * ItemWidth.Width + 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX).TimeDiff * HeightPerKiloMeter - 12 * Config(9)), CInt((deltaX - 1) * ItemWidth.Width + 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX - 1).TimeDiff * HeightPerKiloMeter - 12 * Config(9)))
+                    If ((ShowGraph(1) = False And ShowGraph(2) = False) And (ShowGraph(0) = False And ShowGraph(4) = False)) Then Buffer.DrawLine(GraphDrawPen(3), 12, CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.TimeDiff * HeightPerKiloMeter - 12 * Config(9)), CInt(GraphDrawingSize.Width - 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.TimeDiff * HeightPerKiloMeter - 12 * Config(9)))
+                End If
+                If ShowGraph(4) = True Then
+                    ' Config(5) selects which consumption figure is plotted; both the line and the
+                    ' average follow it.
+                    If Config(5) <> ConfigShow(5, 1, 0) Then
+                        RightPos = Stats.MinMax.Max.ConsumptionPer100
+                        AverageValue = Stats.Average.ConsumptionPer100
+                        OldPosition(0) = FuelList(deltaX - 1).ConsumptionPer100
+                        OldPosition(1) = FuelList(deltaX).ConsumptionPer100
+
+                    Else
+                        RightPos = Stats.MinMax.Max.MilesPerGallon
+                        AverageValue = Stats.Average.MilesPerGallon
+                        OldPosition(0) = FuelList(deltaX - 1).MilesPerGallon
+                        OldPosition(1) = FuelList(deltaX).MilesPerGallon
+                    End If
+                    HeightPerKiloMeter = ItemWidth.Height / Math.Max(0.01, RightPos)
+                    Buffer.DrawLine(GraphDrawPen(4), CInt(deltaX * ItemWidth.Width + 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - OldPosition(1) * HeightPerKiloMeter - 12 * Config(9)), CInt((deltaX - 1) * ItemWidth.Width + 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - OldPosition(0) * HeightPerKiloMeter - 12 * Config(9)))
+                    If ((ShowGraph(1) = False And ShowGraph(2) = False) And (ShowGraph(3) = False And ShowGraph(0) = False)) Then Buffer.DrawLine(GraphDrawPen(4), 12, CInt((deltaY + 1) * GraphDrawingSize.Height - AverageValue * HeightPerKiloMeter - 12 * Config(9)), CInt(GraphDrawingSize.Width - 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - AverageValue * HeightPerKiloMeter - 12 * Config(9)))
+                End If
+            Next deltaX
+        End If
+    End Sub
+
+    Public Sub PreDrawAbout()
+        CreateOwnBackBuffer(MenuLoc.About, InnerDrawSize.Height)
+    End Sub
+
+    Public Sub PreDrawEndMenu()
+        CreateOwnBackBuffer(MenuLoc.EndMenu, InnerDrawSize.Height)
+        Dim ExitSize As SizeF
+        Dim ExitText As String = "Exit"
+        ExitSize = Buffer.MeasureString(ExitText, frmFuel.Font)
+        ' Sized the same way as the icon letters, to fill 90% of the inner area.
+        Dim ExitFont As New Font(frmFuel.Font.Name, Math.Min(frmFuel.Font.Size / ExitSize.Width * InnerDrawSize.Width, frmFuel.Font.Size / ExitSize.Height * InnerDrawSize.Height) * 0.9, FontStyle.Regular)
+        ExitSize = Buffer.MeasureString(ExitText, ExitFont)
+        Buffer.DrawString(ExitText, ExitFont, BlackDrawingBrush, CSng(InnerDrawSize.Width / 2 - ExitSize.Width / 2), CSng(InnerDrawSize.Height / 2 - ExitSize.Height / 2))
+
+    End Sub
+
+    Public Sub DrawAboutPause()
+        ' The red dot is drawn only while tmrDirectX is stopped. Buffer is taken again for the
+        ' About bitmap because it may point at another page's bitmap.
+        If tmrDirectX.Enabled = False Then
+            Buffer = Graphics.FromImage(BufferBitMap(MenuLoc.About))
+            Buffer.FillEllipse(New SolidBrush(Color.Red), CInt(InnerDrawSize.Width - (Config(9) * 2 + (Config(9) * 16))), CInt(Config(9) * 2), CInt(Config(9) * 16), CInt(Config(9) * 16))
+        End If
+    End Sub
+
+
+#End Region
+
+    Public Sub DrawToSurface()
+        DrawMenu()
+        ' Recreated on every call, so it always matches the current size of pctDraw.
+        CreateBackBufferDraw()
+        ' CurrentPosition Y is the scroll offset, and it is zero or negative when the page is
+        ' scrolled down.
+        BackBufferDraw.DrawImage(BufferBitMap(CurrentLocation), 0, CurrentPosition(CurrentLocation).Y)
+        ' The bar is shown only when the content is taller than the view. Its top is -Y / total *
+        ' H and its length H * H / total. Example: H 200, total 400, Y -100 give top 50 and length
+        ' 100.
+        If ObjectHeight(CurrentLocation) * (ItemMax(CurrentLocation) + 1) > InnerDrawSize.Height Then
+            'Size of the Bar
+            BackBufferDraw.FillRectangle(New SolidBrush(Color.Gray), CInt(frmFuel.pctDraw.Width - (4 * Config(9))), CInt(0 - CurrentPosition(CurrentLocation).Y / (ObjectHeight(CurrentLocation) * (ItemMax(CurrentLocation) + 1)) * InnerDrawSize.Height), CInt(4 * Config(9)), CInt(InnerDrawSize.Height * InnerDrawSize.Height / (ObjectHeight(CurrentLocation) * (ItemMax(CurrentLocation) + 1))))
+        End If
+        BackBufferDraw.DrawLine(BlackDrawingPen, 0, InnerDrawSize.Height, frmFuel.pctDraw.Width, InnerDrawSize.Height)
+        ' The menu goes one pixel below the separator line at InnerDrawSize.Height.
+        BackBufferDraw.DrawImage(BackBufferMenuBitMap, 0, InnerDrawSize.Height + 1)
+        frmFuel.pctDraw.Image = BackBufferDrawBitMap
+        ' Tells the caller the picture box has new content to show.
+        NeedRefresh = True
+    End Sub
+
+    Public Sub DrawMenuScroll()
+        DrawMenu()
+        ' Reuses BackBufferDraw from the last DrawToSurface, so that must have run at least once.
+        BackBufferDraw.FillRectangle(WhiteDrawingBrush, 0, 0, frmFuel.pctDraw.Width, InnerDrawSize.Height)
+        ' The icon is centred and raised a quarter line to leave room for its caption underneath.
+        BackBufferDraw.DrawImage(MenuIconBitMap(CurrentLocation), CInt(frmFuel.pctDraw.Width / 2 - IconSize.Width / 2), CInt(InnerDrawSize.Height / 2 - IconSize.Height / 2 - FontLineHeight / 4))
+        BackBufferDraw.DrawString(IconText(CurrentLocation), frmFuel.Font, BlackDrawingBrush, CSng(frmFuel.pctDraw.Width / 2 - IconTextSize(CurrentLocation).Width / 2), CSng(InnerDrawSize.Height / 2 + FontLineHeight / 4 + IconSize.Height / 2))
+        BackBufferDraw.DrawImage(BackBufferMenuBitMap, 0, InnerDrawSize.Height + 1)
+        BackBufferDraw.DrawLine(BlackDrawingPen, 0, InnerDrawSize.Height, frmFuel.pctDraw.Width, InnerDrawSize.Height)
+        frmFuel.pctDraw.Image = BackBufferDrawBitMap
+        NeedRefresh = True
+    End Sub
+
+End Module
