@@ -249,7 +249,7 @@ Module mdlGraphics
                 Dim StringMeasure As SizeF = .MeasureString(StringToMeasure, frmFuel.Font)
                 ' Scales the font so the letter fills 90% of the icon in its tighter direction.
                 ' Example: size 9 measuring 6 by 12 on a 48 icon gives min(72, 36) * 0.9 = 32.4.
-                Dim FontMeasure As New Font(frmFuel.Font.Name, Math.Min(frmFuel.Font.Size / StringMeasure.Width * IconSize.Width, frmFuel.Font.Size / StringMeasure.Height * IconSize.Height) * 0.9, FontStyle.Bold)
+                Dim FontMeasure As New Font(frmFuel.Font.Name, CSng(Math.Min(frmFuel.Font.Size / StringMeasure.Width * IconSize.Width, frmFuel.Font.Size / StringMeasure.Height * IconSize.Height) * 0.9), FontStyle.Bold)
                 StringMeasure = .MeasureString(StringToMeasure, FontMeasure)
                 .DrawString(StringToMeasure, FontMeasure, BlackDrawingBrush, CSng(IconSize.Width / 2 - StringMeasure.Width / 2), CSng(IconSize.Height / 2 - StringMeasure.Height / 2))
             End If
@@ -263,7 +263,7 @@ Module mdlGraphics
             Else
                 Dim StringToMeasure As String = "?"
                 Dim StringMeasure As SizeF = .MeasureString(StringToMeasure, frmFuel.Font)
-                Dim FontMeasure As New Font(frmFuel.Font.Name, Math.Min(frmFuel.Font.Size / StringMeasure.Width * IconSize.Width, frmFuel.Font.Size / StringMeasure.Height * IconSize.Height) * 0.9, FontStyle.Bold)
+                Dim FontMeasure As New Font(frmFuel.Font.Name, CSng(Math.Min(frmFuel.Font.Size / StringMeasure.Width * IconSize.Width, frmFuel.Font.Size / StringMeasure.Height * IconSize.Height) * 0.9), FontStyle.Bold)
                 StringMeasure = .MeasureString(StringToMeasure, FontMeasure)
                 .DrawString(StringToMeasure, FontMeasure, BlackDrawingBrush, CSng(IconSize.Width / 2 - StringMeasure.Width / 2), CSng(IconSize.Height / 2 - StringMeasure.Height / 2))
             End If
@@ -544,6 +544,156 @@ Module mdlGraphics
         End If
     End Sub
 
+    ''' <summary>
+    ''' Fills a triangle pointing in Direction (0 left, 1 right, 2 up, 3 down), centred in Area and
+    ''' half as wide as its shorter side.
+    ''' </summary>
+    Private Sub DrawArrow(ByVal Direction As Byte, ByVal Area As RectangleF)
+        Dim Half As Single = Math.Min(Area.Width, Area.Height) / 4
+        Dim X As Single = Area.X + Area.Width / 2
+        Dim Y As Single = Area.Y + Area.Height / 2
+        Select Case Direction
+            Case 0
+                Buffer.FillPolygon(BlackDrawingBrush, New PointF() {New PointF(X - Half, Y), New PointF(X + Half, Y - Half), New PointF(X + Half, Y + Half)})
+            Case 1
+                Buffer.FillPolygon(BlackDrawingBrush, New PointF() {New PointF(X + Half, Y), New PointF(X - Half, Y - Half), New PointF(X - Half, Y + Half)})
+            Case 2
+                Buffer.FillPolygon(BlackDrawingBrush, New PointF() {New PointF(X, Y - Half), New PointF(X - Half, Y + Half), New PointF(X + Half, Y + Half)})
+            Case Else
+                Buffer.FillPolygon(BlackDrawingBrush, New PointF() {New PointF(X, Y + Half), New PointF(X - Half, Y - Half), New PointF(X + Half, Y - Half)})
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' One page of the list, newest first: row 0 the back arrow, rows 1 to OverViewItemCount the
+    ''' entries of OverViewPage, and on a full page with more to come the forward arrow after them.
+    ''' </summary>
+    Public Sub PreDrawAll()
+        CreateOwnBackBuffer(MenuLoc.All, ObjectHeight(MenuLoc.All) * (ItemMax(MenuLoc.All) + 1))
+        Dim Margin As Single = BlackDrawingPen.Width * 4 * CSng(Config(9))
+        Dim NumberWidth As Single = Buffer.MeasureString(CStr(FuelList.Length) & " ", frmFuel.Font).Width
+        Dim RowTop As Single
+        Dim Entry As Integer
+        Dim ValueString As String
+
+        DrawArrow(0, New RectangleF(0, 0, InnerDrawSize.Width, ObjectHeight(MenuLoc.All)))
+        For Row As Integer = 1 To ItemMax(MenuLoc.All)
+            RowTop = Row * ObjectHeight(MenuLoc.All)
+            Buffer.DrawLine(BlackDrawingPen, 0, RowTop, InnerDrawSize.Width, RowTop)
+            Entry = OverViewPage * OverViewItemCount + Row - 1
+            If Row > OverViewItemCount Or Entry >= FuelList.Length Then
+                If GetOverViewFix() = 0 Then DrawArrow(1, New RectangleF(0, RowTop, InnerDrawSize.Width, ObjectHeight(MenuLoc.All)))
+                Exit For
+            End If
+            With FuelList(Entry)
+                ValueString = .KiloMeters & " " & Config(3) & vbCrLf & _
+                              .FuelAmount & " " & Config(4) & vbCrLf & _
+                              .PriceAmount & " " & Config(2) & vbCrLf & _
+                              .PricePerLiter & " " & Config(2) & vbCrLf & _
+                              .ConsumptionPer100 & vbCrLf & _
+                              .MilesPerGallon & vbCrLf & _
+                              .TimePrint
+            End With
+            ' The number is the one the delete question names.
+            Buffer.DrawString(CStr(Entry + 1), frmFuel.Font, BlackDrawingBrush, Margin, RowTop + Margin)
+            Buffer.DrawString(ConstTempString, frmFuel.Font, BlackDrawingBrush, Margin + NumberWidth, RowTop + Margin)
+            Buffer.DrawString(ValueString, frmFuel.Font, BlackDrawingBrush, Margin + NumberWidth + ConstTempSize.Width, RowTop + Margin)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Rows 0 to 2 edit distance, fuel and price per fuel unit: a caption band FontLineHeight high,
+    ''' then digit columns 0 to 6 (upper half adds 1, lower half takes 1) and column 7 the input
+    ''' field. Row 3 saves. Redraw asks for the redraw that a caller without its own needs.
+    ''' </summary>
+    Public Sub PreDrawAdd(Optional ByVal Redraw As Boolean = False)
+        CreateOwnBackBuffer(MenuLoc.Add, ObjectHeight(MenuLoc.Add) * (ItemMax(MenuLoc.Add) + 1))
+        Dim Caption() As String = {"Distance (" & Config(3) & ")", "Fuel (" & Config(4) & ")", "Price p. " & Config(4) & " (" & Config(2) & ")"}
+        Dim LeftMargin As Single = BlackDrawingPen.Width * 2 * CSng(Config(9))
+        Dim HalfHeight As Single = (ObjectHeight(MenuLoc.Add) - FontLineHeight) / 2
+        Dim ArrowHeight As Single = HalfHeight - NumberSize(0).Height / 2
+        Dim RowTop, Middle, X As Single
+        Dim DigitBrush As SolidBrush
+        Dim Value As Double
+        Dim FieldText As String
+        Dim DecimalMark As String = Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator
+
+        For Row As Integer = 0 To 2
+            RowTop = Row * ObjectHeight(MenuLoc.Add)
+            Middle = RowTop + FontLineHeight + HalfHeight
+            Buffer.FillRectangle(DimGrayDrawingBrush, 0, RowTop, InnerDrawSize.Width, FontLineHeight)
+            Buffer.DrawString(Caption(Row), frmFuel.Font, BlackDrawingBrush, LeftMargin, RowTop)
+            Value = 0
+            For Column As Integer = 0 To 6
+                X = LeftMargin + Column * ArrowCountPerLine
+                ' Digits outside NumberSpan are cut when the entry is saved.
+                If Column < NumberSpan(Row, 0) Or Column > NumberSpan(Row, 1) Then
+                    DigitBrush = DimGrayDrawingBrush
+                Else
+                    DigitBrush = BlackDrawingBrush
+                    Value += AddNumbers(Row, Column) * 10 ^ (3 - Column)
+                End If
+                DrawArrow(2, New RectangleF(X, RowTop + FontLineHeight, ArrowCountPerLine, ArrowHeight))
+                DrawArrow(3, New RectangleF(X, Middle + NumberSize(0).Height / 2, ArrowCountPerLine, ArrowHeight))
+                tempSize = NumberSize(AddNumbers(Row, Column))
+                Buffer.DrawString(CStr(AddNumbers(Row, Column)), frmFuel.Font, DigitBrush, X + (ArrowCountPerLine - tempSize.Width) / 2, Middle - tempSize.Height / 2)
+            Next
+            ' The decimal mark sits between columns 3 and 4.
+            tempSize = Buffer.MeasureString(DecimalMark, frmFuel.Font)
+            Buffer.DrawString(DecimalMark, frmFuel.Font, BlackDrawingBrush, LeftMargin + 4 * ArrowCountPerLine - tempSize.Width / 2, Middle - tempSize.Height / 2)
+            ' Column 7, the input field, with the value as it is saved.
+            If Row = 0 Then Value *= TripFix
+            FieldText = FormatNumber(Value, NumberSpan(Row, 1) - 3, TriState.True, TriState.False, TriState.False).Replace(DecimalMark, vbCrLf & DecimalMark)
+            X = LeftMargin + 7 * ArrowCountPerLine
+            Buffer.DrawRectangle(BlackDrawingPen, X, Middle - NumberFieldSize.Height / 2, InnerDrawSize.Width - X - LeftMargin, NumberFieldSize.Height)
+            Buffer.DrawString(FieldText, frmFuel.Font, BlackDrawingBrush, X + LeftMargin, Middle - NumberFieldSize.Height / 2)
+        Next
+
+        RowTop = 3 * ObjectHeight(MenuLoc.Add)
+        Buffer.DrawRectangle(BlackDrawingPen, LeftMargin, RowTop + LeftMargin, InnerDrawSize.Width - 2 * LeftMargin, ObjectHeight(MenuLoc.Add) - 2 * LeftMargin)
+        tempSize = Buffer.MeasureString("Save", frmFuel.Font)
+        Buffer.DrawString("Save", frmFuel.Font, BlackDrawingBrush, (InnerDrawSize.Width - tempSize.Width) / 2, RowTop + (ObjectHeight(MenuLoc.Add) - tempSize.Height) / 2)
+
+        If Redraw Then NeedRedraw = True
+    End Sub
+
+    ''' <summary>
+    ''' Rows 0 to 11 are the settings: name, left arrow, the selected option (with its value when it
+    ''' is "custom") and right arrow. Row 12 saves; row 13 exports on the left and imports on the
+    ''' right half.
+    ''' </summary>
+    Public Sub PreDrawConfig()
+        CreateOwnBackBuffer(MenuLoc.Config, ObjectHeight(MenuLoc.Config) * (ItemMax(MenuLoc.Config) + 1))
+        Dim ArrowWidth As Single = 48 * CSng(Config(9))
+        Dim RowTop As Single
+        Dim OptionText As String
+
+        For Row As Integer = 0 To MyConfig.EndConfig - 1
+            RowTop = Row * ObjectHeight(MenuLoc.Config)
+            Buffer.DrawLine(BlackDrawingPen, 0, RowTop, InnerDrawSize.Width, RowTop)
+            Buffer.DrawString(ConfigName(Row), frmFuel.Font, BlackDrawingBrush, (InnerDrawSize.Width - ConfigNameSize(Row).Width) / 2, RowTop + FontLineHeight / 2)
+            DrawArrow(0, New RectangleF(0, RowTop + FontLineHeight * 2, ArrowWidth, FontLineHeight * 2))
+            DrawArrow(1, New RectangleF(InnerDrawSize.Width - ArrowWidth, RowTop + FontLineHeight * 2, ArrowWidth, FontLineHeight * 2))
+            OptionText = ConfigShow(Row, ConfigSelected(Row), 1)
+            If ConfigShow(Row, ConfigSelected(Row), 0) = "custom" Then OptionText &= vbCrLf & ConfigCustom(Row)
+            tempSize = Buffer.MeasureString(OptionText, frmFuel.Font)
+            Buffer.DrawString(OptionText, frmFuel.Font, BlackDrawingBrush, (InnerDrawSize.Width - tempSize.Width) / 2, RowTop + FontLineHeight * 2)
+        Next
+
+        RowTop = MyConfig.EndConfig * ObjectHeight(MenuLoc.Config)
+        Buffer.DrawLine(BlackDrawingPen, 0, RowTop, InnerDrawSize.Width, RowTop)
+        tempSize = Buffer.MeasureString("Save", frmFuel.Font)
+        Buffer.DrawString("Save", frmFuel.Font, BlackDrawingBrush, (InnerDrawSize.Width - tempSize.Width) / 2, RowTop + (ObjectHeight(MenuLoc.Config) - tempSize.Height) / 2)
+
+        RowTop += ObjectHeight(MenuLoc.Config)
+        Buffer.DrawLine(BlackDrawingPen, 0, RowTop, InnerDrawSize.Width, RowTop)
+        Buffer.DrawLine(BlackDrawingPen, CSng(InnerDrawSize.Width / 2), RowTop, CSng(InnerDrawSize.Width / 2), RowTop + ObjectHeight(MenuLoc.Config))
+        tempSize = Buffer.MeasureString("Export", frmFuel.Font)
+        Buffer.DrawString("Export", frmFuel.Font, BlackDrawingBrush, (InnerDrawSize.Width / 2 - tempSize.Width) / 2, RowTop + (ObjectHeight(MenuLoc.Config) - tempSize.Height) / 2)
+        tempSize = Buffer.MeasureString("Import", frmFuel.Font)
+        Buffer.DrawString("Import", frmFuel.Font, BlackDrawingBrush, InnerDrawSize.Width * 3 / 4 - tempSize.Width / 2, RowTop + (ObjectHeight(MenuLoc.Config) - tempSize.Height) / 2)
+    End Sub
+
     Public Sub PreDrawAbout()
         CreateOwnBackBuffer(MenuLoc.About, InnerDrawSize.Height)
     End Sub
@@ -554,7 +704,7 @@ Module mdlGraphics
         Dim ExitText As String = "Exit"
         ExitSize = Buffer.MeasureString(ExitText, frmFuel.Font)
         ' Sized the same way as the icon letters, to fill 90% of the inner area.
-        Dim ExitFont As New Font(frmFuel.Font.Name, Math.Min(frmFuel.Font.Size / ExitSize.Width * InnerDrawSize.Width, frmFuel.Font.Size / ExitSize.Height * InnerDrawSize.Height) * 0.9, FontStyle.Regular)
+        Dim ExitFont As New Font(frmFuel.Font.Name, CSng(Math.Min(frmFuel.Font.Size / ExitSize.Width * InnerDrawSize.Width, frmFuel.Font.Size / ExitSize.Height * InnerDrawSize.Height) * 0.9), FontStyle.Regular)
         ExitSize = Buffer.MeasureString(ExitText, ExitFont)
         Buffer.DrawString(ExitText, ExitFont, BlackDrawingBrush, CSng(InnerDrawSize.Width / 2 - ExitSize.Width / 2), CSng(InnerDrawSize.Height / 2 - ExitSize.Height / 2))
 

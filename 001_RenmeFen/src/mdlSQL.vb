@@ -402,13 +402,10 @@ Module mdlSQL
 
         Call mySqlReader.Read()
 
-        ' The totals are rounded to whole numbers before the averages below are taken from them.
+        ' The totals are rounded to whole numbers only after the averages below are taken from them.
         Stats.All.KiloMeters = CDbl(mySqlReader("kilometers"))
-        Stats.All.KiloMeters = Math.Round(Stats.All.KiloMeters, 0)
         Stats.All.FuelAmount = CDbl(mySqlReader("fuelamount"))
-        Stats.All.FuelAmount = Math.Round(Stats.All.FuelAmount, 0)
         Stats.All.PriceAmount = CDbl(mySqlReader("priceamount"))
-        Stats.All.PriceAmount = Math.Round(Stats.All.PriceAmount, 0)
         ' On an empty table ExecuteScalar returns nothing and the parse throws, which leaves a
         ' time length of 0.
         Try
@@ -429,6 +426,9 @@ Module mdlSQL
         Stats.Average.PricePerLiter = Math.Round(ReplaceInfinity(Stats.All.PriceAmount / Stats.All.FuelAmount), 3)
         Stats.Average.ConsumptionPer100 = Math.Round(ReplaceInfinity(Stats.All.FuelAmount / Stats.All.KiloMeters) * 100, 2)
         Stats.All.TimeLength = Math.Round(Stats.All.TimeLength, 0)
+        Stats.All.KiloMeters = Math.Round(Stats.All.KiloMeters, 0)
+        Stats.All.FuelAmount = Math.Round(Stats.All.FuelAmount, 0)
+        Stats.All.PriceAmount = Math.Round(Stats.All.PriceAmount, 0)
 
         ' ExecuteScalar takes the first row, so ascending order yields the minimum and descending
         ' order the maximum.

@@ -8,9 +8,9 @@ Module mdlStartUp
     Public Sub StartUp()
         AppPath = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase) 'Get Filepath
         'If It's using the Developer IDE Editor, then it's not an Application
-        If AppPath.StartsWith("file:\") Then
-            ' Substring(6) removes all six characters of "file:\".
-            AppPath = AppPath.Substring(6)          'Remove heading file:\ without the first \
+        If AppPath.StartsWith("file:") Then
+            ' Removes "file:" and, on Windows, the "\" after it; Mono gives "file:/dir" and keeps "/dir".
+            AppPath = AppPath.Substring(5).TrimStart("\"c)          'Remove heading file:\ without the first \
             frmFuel.Font = New Drawing.Font(frmFuel.Font.Name, frmFuel.Font.Size + 8, frmFuel.Font.Style)           'Enlarge to fit the PocketPC Emulator
             frmFuel.Height = 640
             frmFuel.Width = 480
@@ -59,7 +59,8 @@ Module mdlStartUp
 
         tmrDirectX.Enabled = False
         tmrDirectX.Interval = 150
-        ' The handler is attached here, so a second StartUp call would run it twice per tick.
+        ' ConfigMenuSave runs StartUp again, so the handler is taken off first and stays attached once.
+        RemoveHandler tmrDirectX.Tick, AddressOf tmrDirectX_Tick
         AddHandler tmrDirectX.Tick, AddressOf tmrDirectX_Tick
 
         Dim LastGraphText As String

@@ -6,23 +6,18 @@ Partial Public Class frmFuel
     Public HighlightSum, HighlightAverage, HighlightMin, HighlightMax As Boolean
 
     ''' <summary>
-    ''' Only non-negative numbers survive. A rejected edit removes the character left of the caret,
+    ''' Only non-negative numbers survive, and an empty box is left as it is. A rejected edit removes the character left of the caret,
     ''' or the selection if it is longer, so typing "x" after "12" leaves "12". Setting Text raises
     ''' TextChanged again, so this runs once more on the result.
     ''' </summary>
     Sub ParseTextbox(ByVal sender As Object)
-        If Not IsNumeric(DirectCast(sender, TextBox).Text) OrElse DirectCast(sender, TextBox).Text.StartsWith("-") Then
+        If DirectCast(sender, TextBox).Text <> "" AndAlso (Not IsNumeric(DirectCast(sender, TextBox).Text) OrElse DirectCast(sender, TextBox).Text.StartsWith("-")) Then
             DirectCast(sender, TextBox).Text = DirectCast(sender, TextBox).Text.Remove(DirectCast(sender, TextBox).SelectionStart - 1, Math.Max(1, DirectCast(sender, TextBox).SelectionLength))
             DirectCast(sender, TextBox).SelectionStart = mdlFunctions.GetWordEnd(DirectCast(sender, TextBox).Text)
         End If
     End Sub
 
     'Form
-    Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' StartUp reads and resizes this form's fonts and controls.
-        StartUp()
-    End Sub
-
     ''' <summary>
     ''' Frees the back buffer and clears isStartUp, which StartUp sets once loading is done.
     ''' </summary>
@@ -32,13 +27,6 @@ Partial Public Class frmFuel
     End Sub
 
     'Events
-
-    'Stepping erhöhen
-    Public Sub ChangeStepping(ByVal factor As Double)
-        ' Each unit of factor adds 60: factor 1 adds 60, factor 0.5 adds 30, and a negative factor
-        ' lowers Stepping.
-        Stepping += (60 * factor)
-    End Sub
 
     Private Sub CheckBox_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkKiloMeters.CheckedChanged, chkFuelAmount.CheckedChanged, chkPriceAmount.CheckedChanged, chkPricePerLiter.CheckedChanged, chkConsumption.CheckedChanged
         ' Matched by control name, so renaming a checkbox breaks its link. Index 0 is distance, 1
@@ -70,11 +58,6 @@ Partial Public Class frmFuel
         Metrics = txtMetrics.Text
         SaveConfig()
         NeedRedraw = True
-    End Sub
-
-    'Timer für das Neuzeichnen = Bessere Performance
-    Private Sub tmrDraw_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrDraw.Tick
-        Draw()
     End Sub
 
     'Daten ein- /ausblenden
@@ -153,6 +136,47 @@ Partial Public Class frmFuel
 
     Private Sub txt_Change(sender As System.Object, e As System.EventArgs) Handles txtFuelAmount.TextChanged, txtPricePerLiter.TextChanged, txtPriceAmount.TextChanged
         ParseTextbox(sender)
+    End Sub
+
+    ''' <summary>
+    ''' Called by the timer: when a redraw was asked for, brings the Info, Import and Graph tabs up
+    ''' to date with Stats and the list.
+    ''' </summary>
+    Sub Draw()
+        If Not NeedRedraw Then Exit Sub
+        rlblDistanceSum.Text = Stats.All.KiloMeters & Metrics
+        rlblFuelSum.Text = Stats.All.FuelAmount & "l"
+        rlblPriceSum.Text = Stats.All.PriceAmount & Currency
+        ShowStats(Stats.Average, rlblDistanceAVG, rlblFuelAVG, rlblPriceAVG, rlblPricePLAVG, rlblLPer100AVG, rlblLengthAVG)
+        ShowStats(Stats.MinMax.Min, rlblDistanceMin, rlblFuelMin, rlblPriceMin, rlblPricePLMin, rlblLPer100Min, rlblLengthMin)
+        ShowStats(Stats.MinMax.Max, rlblDistanceMax, rlblFuelMax, rlblPriceMax, rlblPricePLMax, rlblLPer100Max, rlblLengthMax)
+        rlblCount.Text = ItemCount - 1 & " entries"
+        rlblCountStat.Text = rlblCount.Text
+
+        Dim DataText As String = ""
+        For Entry As Integer = 0 To ItemCount - 2
+            With FuelList(Entry)
+                DataText &= Entry + 1 & ": " & .KiloMeters & Metrics & " " & .FuelAmount & "l " & .PriceAmount & Currency & " " & .PricePerLiter & Currency & " " & .ConsumptionPer100 & " " & .TimePrint & vbNewLine
+            End With
+        Next
+        boxData.Text = DataText
+
+        Dim GraphBitmap As New Bitmap(Math.Max(1, picGraph.Width), Math.Max(1, picGraph.Height))
+        Dim GraphSurface As Graphics = Graphics.FromImage(GraphBitmap)
+        GraphSurface.Clear(Color.White)
+        DrawGraph(GraphSurface, New Rectangle(4, 4, GraphBitmap.Width - 8, GraphBitmap.Height - 8))
+        GraphSurface.Dispose()
+        If picGraph.Image IsNot Nothing Then picGraph.Image.Dispose()
+        picGraph.Image = GraphBitmap
+    End Sub
+
+    Private Sub ShowStats(ByVal Values As AverageStats, ByVal Distance As Label, ByVal Fuel As Label, ByVal Price As Label, ByVal PricePL As Label, ByVal LPer100 As Label, ByVal Length As Label)
+        Distance.Text = Values.KiloMeters & Metrics
+        Fuel.Text = Values.FuelAmount & "l"
+        Price.Text = Values.PriceAmount & Currency
+        PricePL.Text = Values.PricePerLiter & Currency
+        LPer100.Text = CStr(Values.ConsumptionPer100)
+        Length.Text = Values.TimeLength & "d"
     End Sub
 
 End Class

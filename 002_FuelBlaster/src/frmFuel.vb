@@ -274,6 +274,9 @@ Public Class frmFuel
         'Set time
         tempLastSpeedTime = Environment.TickCount
 
+        'Bring the other tabs up to date before the request for a redraw is cleared
+        Draw()
+
         ' If you have to redraw BackbufferBitmap then dont refresh bitmap at the same time 
         ' Commen error: You draw before you redraw (ghost-items)
         If NeedRedraw Then

@@ -23,7 +23,7 @@ Module mdlFunctions
         Write.Close()
     End Sub
     Public Sub LoadConfig()
-        If File.Exists(AppPath & "\config.cfg") And False Then
+        If File.Exists(AppPath & "\config.cfg") Then
             Dim reader As New System.IO.StreamReader(AppPath & "\config.cfg", Encoding.Default)
             Currency = reader.ReadLine
             Metrics = reader.ReadLine
@@ -38,6 +38,12 @@ Module mdlFunctions
             SaveConfig()
         End If
     End Sub
+    ''' <summary>
+    ''' The caret position at the end of the last word, after any trailing blanks are left out.
+    ''' </summary>
+    Public Function GetWordEnd(ByVal Text As String) As Integer
+        Return Text.TrimEnd().Length
+    End Function
     ''' <summary>
     ''' Line order is the file format: currency first, distance unit second. The trailing lines only
     ''' describe that layout to a reader of the file.

@@ -104,4 +104,70 @@ Module mdlGraphics
 
         NeedRefresh = True
     End Sub
+    ''' <summary>
+    ''' Makes BackBuffer fit ItemCount and draws the Show list into it, ObjectHeight a row: row 0
+    ''' the export button, row 1 the graph button with the chosen series, rows 2 and on one entry
+    ''' each, newest first. pctDraw_MouseUp reads the rows back in the same order.
+    ''' </summary>
+    Public Sub PreDraw()
+        CreateBackBuffer()
+        BackBuffer.Clear(Color.White)
+        Dim Margin As Single = BlackDrawingPen.Width * 4
+        Dim NumberWidth As Single = BackBuffer.MeasureString(CStr(ItemCount) & " ", frmFuel.Font).Width
+        Dim RowTop As Single
+        Dim Values As String
+
+        tempSize = BackBuffer.MeasureString("Export (double tap)", frmFuel.Font)
+        BackBuffer.FillRectangle(SkyBlueDrawingBrush, Margin, Margin, frmFuel.pctDraw.Width - 2 * Margin, ObjectHeight - 2 * Margin)
+        BackBuffer.DrawString("Export (double tap)", frmFuel.Font, BlackDrawingBrush, (frmFuel.pctDraw.Width - tempSize.Width) / 2, (ObjectHeight - tempSize.Height) / 2)
+
+        DrawingObjectRectangle = New Rectangle(CInt(Margin), CInt(ObjectHeight + Margin), CInt(frmFuel.pctDraw.Width - 2 * Margin), CInt(ObjectHeight - 2 * Margin))
+        BackBuffer.DrawRectangle(DimGrayDrawingPen, DrawingObjectRectangle)
+        DrawGraph(BackBuffer, DrawingObjectRectangle)
+        BackBuffer.DrawString("Graph (double tap)", frmFuel.Font, BlackDrawingBrush, DrawingObjectRectangle.X, DrawingObjectRectangle.Y)
+
+        For Entry As Integer = 0 To ItemCount - 2
+            RowTop = (Entry + 2) * ObjectHeight
+            BackBuffer.DrawLine(BlackDrawingPen, 0, RowTop, frmFuel.pctDraw.Width, RowTop)
+            With FuelList(Entry)
+                Values = Format(.KiloMeters, "0.00") & Metrics & vbNewLine & _
+                         Format(.FuelAmount, "0.00") & "l" & vbNewLine & _
+                         Format(.PriceAmount, "0.00") & Currency & vbNewLine & _
+                         Format(.PricePerLiter, "0.000") & Currency & vbNewLine & _
+                         .ConsumptionPer100 & vbNewLine & _
+                         .TimePrint
+            End With
+            ' The number is the one the delete question names.
+            BackBuffer.DrawString(CStr(Entry + 1), frmFuel.Font, BlackDrawingBrush, Margin, RowTop + Margin)
+            BackBuffer.DrawString(ConstTempString, frmFuel.Font, BlackDrawingBrush, Margin + NumberWidth, RowTop + Margin)
+            BackBuffer.DrawString(Values, frmFuel.Font, BlackDrawingBrush, Margin + NumberWidth + ConstTempSize.Width, RowTop + Margin)
+        Next
+    End Sub
+    ''' <summary>
+    ''' Draws each series that ShowGraph holds across Area, the oldest entry on the left, each scaled
+    ''' between its own whole-number Min and Max: distance red, fuel blue, price amount orange,
+    ''' price per litre green and consumption magenta.
+    ''' </summary>
+    Public Sub DrawGraph(ByVal Target As Graphics, ByVal Area As Rectangle)
+        Dim GraphPens() As Pen = {RedGraphDrawingPen, BlueGraphDrawingPen, OrangeGraphDrawingPen, GreenGraphDrawingPen, MagentaGraphDrawingPen}
+        Dim Count As Integer = ItemCount - 1
+        If Count < 2 Then Exit Sub
+        Dim Values(Count - 1) As Double
+        Dim Points(Count - 1) As PointF
+        For Series As Integer = 0 To 4
+            If ShowGraph(Series) Then
+                For Entry As Integer = 0 To Count - 1
+                    With FuelList(Entry)
+                        Values(Entry) = Choose(Series + 1, .KiloMeters, .FuelAmount, .PriceAmount, .PricePerLiter, .ConsumptionPer100)
+                    End With
+                Next
+                Min = CInt(Math.Floor(Values.Min()))
+                Max = CInt(Math.Ceiling(Values.Max()))
+                For Entry As Integer = 0 To Count - 1
+                    Points(Entry) = New PointF(CSng(Area.Right - Entry * Area.Width / (Count - 1)), CSng(Area.Bottom - (Values(Entry) - Min) / Math.Max(1, Max - Min) * Area.Height))
+                Next
+                Target.DrawLines(GraphPens(Series), Points)
+            End If
+        Next
+    End Sub
 End Module

@@ -8,8 +8,9 @@ Module mdlStartUp
 
         'Programmverzeichnis ermitteln und Formgrösse für gepacktes Programm
         AppPath = Path.GetDirectoryName(Assembly.GetExecutingAssembly.GetName.CodeBase)
-        If AppPath.StartsWith("file:\") Then
-            AppPath = AppPath.Substring(6)
+        ' Removes "file:" and, on Windows, the "\" after it; Mono gives "file:/dir" and keeps "/dir".
+        If AppPath.StartsWith("file:") Then
+            AppPath = AppPath.Substring(5).TrimStart("\"c)
             frmFuel.Font = New Font(frmFuel.Font.Name, frmFuel.Font.Size + 8, frmFuel.Font.Style)
             frmFuel.tabControl.Font = frmFuel.Font
             frmFuel.Height = 800
@@ -54,7 +55,9 @@ Module mdlStartUp
 
         'Einstellungen laden
         LoadConfig()
-        ' LoadConfig runs first, so Stepping ends 60 above the loaded value.
+        frmFuel.txtCurrency.Text = Currency
+        frmFuel.txtMetrics.Text = Metrics
+        ' Selects step 1, whose button is then disabled.
         frmFuel.ChangeStepping(1)
 
         'Startup erledigt!
