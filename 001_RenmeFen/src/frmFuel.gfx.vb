@@ -596,8 +596,8 @@ Module mdlGraphics
             End With
             ' The number is the one the delete question names.
             Buffer.DrawString(CStr(Entry + 1), frmFuel.Font, BlackDrawingBrush, Margin, RowTop + Margin)
-            Buffer.DrawString(ConstTempString, frmFuel.Font, BlackDrawingBrush, Margin + NumberWidth, RowTop + Margin)
-            Buffer.DrawString(ValueString, frmFuel.Font, BlackDrawingBrush, Margin + NumberWidth + ConstTempSize.Width, RowTop + Margin)
+            Buffer.DrawString(ConstTempString, frmFuel.Font, BlackDrawingBrush, 2 * Margin + NumberWidth, RowTop + Margin)
+            Buffer.DrawString(ValueString, frmFuel.Font, BlackDrawingBrush, 2 * Margin + NumberWidth + ConstTempSize.Width, RowTop + Margin)
         Next
     End Sub
 

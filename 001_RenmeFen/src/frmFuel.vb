@@ -295,7 +295,7 @@ Public Class frmFuel
                     Next
                 End If
             ElseIf CurrentLocation = MenuLoc.Config Then
-                If SelectedItem < ItemMax(MenuLoc.Config) Then
+                If SelectedItem < ItemMax(MenuLoc.Config) - 1 Then
                     If e.X < 48 * Config(9) Then
                         'Left Arrow
                         AddRemoveConfig(-1, SelectedItem)

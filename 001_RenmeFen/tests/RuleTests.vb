@@ -74,6 +74,9 @@ Public Class RuleTests
         Assert.Equal(1, ConfigSelected(MyConfig.DistanceAddType))
         MenuTap(MenuLoc.Config)
         Assert.Equal(0, ConfigSelected(MyConfig.DistanceAddType))
+        ' The left edge of the Save row is no setting's arrow.
+        RowTap(MyConfig.EndConfig, 5)
+        Assert.Equal(MenuLoc.Config, CurrentLocation)
     End Sub
 
     <Fact>

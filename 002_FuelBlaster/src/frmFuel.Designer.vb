@@ -56,31 +56,31 @@ Partial Class frmFuel
         Me.tabImport = New System.Windows.Forms.TabPage
         Me.tabGraph = New System.Windows.Forms.TabPage
         Me.tabInfo = New System.Windows.Forms.TabPage
-        Me.rlblCurrency = New System.Windows.Forms.Label
-        Me.txtCurrency = New System.Windows.Forms.TextBox
-        Me.rlblMetrics = New System.Windows.Forms.Label
-        Me.txtMetrics = New System.Windows.Forms.TextBox
-        Me.chkKiloMeters = New System.Windows.Forms.CheckBox
-        Me.chkFuelAmount = New System.Windows.Forms.CheckBox
-        Me.chkPriceAmount = New System.Windows.Forms.CheckBox
-        Me.chkPricePerLiter = New System.Windows.Forms.CheckBox
-        Me.chkConsumption = New System.Windows.Forms.CheckBox
         Me.btnSave = New System.Windows.Forms.Button
-        Me.rlblFuelAmount = New System.Windows.Forms.Label
-        Me.txtFuelAmount = New System.Windows.Forms.TextBox
-        Me.rlblPriceAmount = New System.Windows.Forms.Label
-        Me.txtPriceAmount = New System.Windows.Forms.TextBox
-        Me.rlblPricePerLiter = New System.Windows.Forms.Label
-        Me.txtPricePerLiter = New System.Windows.Forms.TextBox
-        Me.btnImportStart = New System.Windows.Forms.Button
-        Me.btnClearTable = New System.Windows.Forms.Button
-        Me.btnExportCSV = New System.Windows.Forms.Button
-        Me.btnSettings = New System.Windows.Forms.Button
-        Me.rbtnDraw1 = New System.Windows.Forms.RadioButton
-        Me.rbtnDraw2 = New System.Windows.Forms.RadioButton
-        Me.rlblCount = New System.Windows.Forms.Label
+        Me.chkConsumption = New System.Windows.Forms.CheckBox
+        Me.chkPricePerLiter = New System.Windows.Forms.CheckBox
+        Me.chkPriceAmount = New System.Windows.Forms.CheckBox
+        Me.chkFuelAmount = New System.Windows.Forms.CheckBox
+        Me.chkKiloMeters = New System.Windows.Forms.CheckBox
+        Me.txtMetrics = New System.Windows.Forms.TextBox
+        Me.rlblMetrics = New System.Windows.Forms.Label
+        Me.txtCurrency = New System.Windows.Forms.TextBox
+        Me.rlblCurrency = New System.Windows.Forms.Label
         Me.pnlData = New System.Windows.Forms.Panel
         Me.boxData = New System.Windows.Forms.TextBox
+        Me.rlblCount = New System.Windows.Forms.Label
+        Me.rbtnDraw2 = New System.Windows.Forms.RadioButton
+        Me.rbtnDraw1 = New System.Windows.Forms.RadioButton
+        Me.btnSettings = New System.Windows.Forms.Button
+        Me.btnExportCSV = New System.Windows.Forms.Button
+        Me.btnClearTable = New System.Windows.Forms.Button
+        Me.btnImportStart = New System.Windows.Forms.Button
+        Me.txtPricePerLiter = New System.Windows.Forms.TextBox
+        Me.rlblPricePerLiter = New System.Windows.Forms.Label
+        Me.txtPriceAmount = New System.Windows.Forms.TextBox
+        Me.rlblPriceAmount = New System.Windows.Forms.Label
+        Me.txtFuelAmount = New System.Windows.Forms.TextBox
+        Me.rlblFuelAmount = New System.Windows.Forms.Label
         Me.picGraph = New System.Windows.Forms.PictureBox
         Me.pnlInformation = New System.Windows.Forms.Panel
         Me.btnShowInfo = New System.Windows.Forms.Button
@@ -481,207 +481,231 @@ Partial Class frmFuel
         Me.tabInfo.Size = New System.Drawing.Size(240, 238)
         Me.tabControl.Controls.Add(Me.tabInfo)
         '
-        'rlblCurrency
+        'btnSave
         '
-        Me.rlblCurrency.Name = "rlblCurrency"
-        Me.rlblCurrency.Text = "Currency"
-        Me.rlblCurrency.Location = New System.Drawing.Point(3, 8)
-        Me.rlblCurrency.Size = New System.Drawing.Size(85, 20)
-        Me.tabSettings.Controls.Add(Me.rlblCurrency)
-        '
-        'txtCurrency
-        '
-        Me.txtCurrency.Name = "txtCurrency"
-        Me.txtCurrency.Location = New System.Drawing.Point(90, 5)
-        Me.txtCurrency.Size = New System.Drawing.Size(140, 20)
-        Me.tabSettings.Controls.Add(Me.txtCurrency)
-        '
-        'rlblMetrics
-        '
-        Me.rlblMetrics.Name = "rlblMetrics"
-        Me.rlblMetrics.Text = "Distance unit"
-        Me.rlblMetrics.Location = New System.Drawing.Point(3, 33)
-        Me.rlblMetrics.Size = New System.Drawing.Size(85, 20)
-        Me.tabSettings.Controls.Add(Me.rlblMetrics)
-        '
-        'txtMetrics
-        '
-        Me.txtMetrics.Name = "txtMetrics"
-        Me.txtMetrics.Location = New System.Drawing.Point(90, 30)
-        Me.txtMetrics.Size = New System.Drawing.Size(140, 20)
-        Me.tabSettings.Controls.Add(Me.txtMetrics)
-        '
-        'chkKiloMeters
-        '
-        Me.chkKiloMeters.Name = "chkKiloMeters"
-        Me.chkKiloMeters.Text = "Distance (red)"
-        Me.chkKiloMeters.Location = New System.Drawing.Point(3, 58)
-        Me.chkKiloMeters.Size = New System.Drawing.Size(226, 20)
-        Me.chkKiloMeters.Checked = True
-        Me.tabSettings.Controls.Add(Me.chkKiloMeters)
-        '
-        'chkFuelAmount
-        '
-        Me.chkFuelAmount.Name = "chkFuelAmount"
-        Me.chkFuelAmount.Text = "Fuel (blue)"
-        Me.chkFuelAmount.Location = New System.Drawing.Point(3, 80)
-        Me.chkFuelAmount.Size = New System.Drawing.Size(226, 20)
-        Me.chkFuelAmount.Checked = True
-        Me.tabSettings.Controls.Add(Me.chkFuelAmount)
-        '
-        'chkPriceAmount
-        '
-        Me.chkPriceAmount.Name = "chkPriceAmount"
-        Me.chkPriceAmount.Text = "Price amount (orange)"
-        Me.chkPriceAmount.Location = New System.Drawing.Point(3, 102)
-        Me.chkPriceAmount.Size = New System.Drawing.Size(226, 20)
-        Me.chkPriceAmount.Checked = True
-        Me.tabSettings.Controls.Add(Me.chkPriceAmount)
-        '
-        'chkPricePerLiter
-        '
-        Me.chkPricePerLiter.Name = "chkPricePerLiter"
-        Me.chkPricePerLiter.Text = "Price per litre (green)"
-        Me.chkPricePerLiter.Location = New System.Drawing.Point(3, 124)
-        Me.chkPricePerLiter.Size = New System.Drawing.Size(226, 20)
-        Me.chkPricePerLiter.Checked = True
-        Me.tabSettings.Controls.Add(Me.chkPricePerLiter)
+        Me.btnSave.Name = "btnSave"
+        Me.btnSave.Text = "Save"
+        Me.btnSave.Location = New System.Drawing.Point(0, 0)
+        Me.btnSave.Size = New System.Drawing.Size(240, 36)
+        Me.btnSave.Dock = System.Windows.Forms.DockStyle.Top
+        Me.tabSettings.Controls.Add(Me.btnSave)
         '
         'chkConsumption
         '
         Me.chkConsumption.Name = "chkConsumption"
         Me.chkConsumption.Text = "Consumption (magenta)"
-        Me.chkConsumption.Location = New System.Drawing.Point(3, 146)
-        Me.chkConsumption.Size = New System.Drawing.Size(226, 20)
+        Me.chkConsumption.Location = New System.Drawing.Point(0, 0)
+        Me.chkConsumption.Size = New System.Drawing.Size(240, 36)
+        Me.chkConsumption.Dock = System.Windows.Forms.DockStyle.Top
         Me.chkConsumption.Checked = True
         Me.tabSettings.Controls.Add(Me.chkConsumption)
         '
-        'btnSave
+        'chkPricePerLiter
         '
-        Me.btnSave.Name = "btnSave"
-        Me.btnSave.Text = "Save"
-        Me.btnSave.Location = New System.Drawing.Point(3, 172)
-        Me.btnSave.Size = New System.Drawing.Size(226, 30)
-        Me.tabSettings.Controls.Add(Me.btnSave)
+        Me.chkPricePerLiter.Name = "chkPricePerLiter"
+        Me.chkPricePerLiter.Text = "Price per litre (green)"
+        Me.chkPricePerLiter.Location = New System.Drawing.Point(0, 0)
+        Me.chkPricePerLiter.Size = New System.Drawing.Size(240, 36)
+        Me.chkPricePerLiter.Dock = System.Windows.Forms.DockStyle.Top
+        Me.chkPricePerLiter.Checked = True
+        Me.tabSettings.Controls.Add(Me.chkPricePerLiter)
         '
-        'rlblFuelAmount
+        'chkPriceAmount
         '
-        Me.rlblFuelAmount.Name = "rlblFuelAmount"
-        Me.rlblFuelAmount.Text = "Fuel amount"
-        Me.rlblFuelAmount.Location = New System.Drawing.Point(3, 6)
-        Me.rlblFuelAmount.Size = New System.Drawing.Size(90, 20)
-        Me.tabImport.Controls.Add(Me.rlblFuelAmount)
+        Me.chkPriceAmount.Name = "chkPriceAmount"
+        Me.chkPriceAmount.Text = "Price amount (orange)"
+        Me.chkPriceAmount.Location = New System.Drawing.Point(0, 0)
+        Me.chkPriceAmount.Size = New System.Drawing.Size(240, 36)
+        Me.chkPriceAmount.Dock = System.Windows.Forms.DockStyle.Top
+        Me.chkPriceAmount.Checked = True
+        Me.tabSettings.Controls.Add(Me.chkPriceAmount)
         '
-        'txtFuelAmount
+        'chkFuelAmount
         '
-        Me.txtFuelAmount.Name = "txtFuelAmount"
-        Me.txtFuelAmount.Location = New System.Drawing.Point(95, 3)
-        Me.txtFuelAmount.Size = New System.Drawing.Size(135, 20)
-        Me.tabImport.Controls.Add(Me.txtFuelAmount)
+        Me.chkFuelAmount.Name = "chkFuelAmount"
+        Me.chkFuelAmount.Text = "Fuel (blue)"
+        Me.chkFuelAmount.Location = New System.Drawing.Point(0, 0)
+        Me.chkFuelAmount.Size = New System.Drawing.Size(240, 36)
+        Me.chkFuelAmount.Dock = System.Windows.Forms.DockStyle.Top
+        Me.chkFuelAmount.Checked = True
+        Me.tabSettings.Controls.Add(Me.chkFuelAmount)
         '
-        'rlblPriceAmount
+        'chkKiloMeters
         '
-        Me.rlblPriceAmount.Name = "rlblPriceAmount"
-        Me.rlblPriceAmount.Text = "Price amount"
-        Me.rlblPriceAmount.Location = New System.Drawing.Point(3, 29)
-        Me.rlblPriceAmount.Size = New System.Drawing.Size(90, 20)
-        Me.tabImport.Controls.Add(Me.rlblPriceAmount)
+        Me.chkKiloMeters.Name = "chkKiloMeters"
+        Me.chkKiloMeters.Text = "Distance (red)"
+        Me.chkKiloMeters.Location = New System.Drawing.Point(0, 0)
+        Me.chkKiloMeters.Size = New System.Drawing.Size(240, 36)
+        Me.chkKiloMeters.Dock = System.Windows.Forms.DockStyle.Top
+        Me.chkKiloMeters.Checked = True
+        Me.tabSettings.Controls.Add(Me.chkKiloMeters)
         '
-        'txtPriceAmount
+        'txtMetrics
         '
-        Me.txtPriceAmount.Name = "txtPriceAmount"
-        Me.txtPriceAmount.Location = New System.Drawing.Point(95, 26)
-        Me.txtPriceAmount.Size = New System.Drawing.Size(135, 20)
-        Me.tabImport.Controls.Add(Me.txtPriceAmount)
+        Me.txtMetrics.Name = "txtMetrics"
+        Me.txtMetrics.Location = New System.Drawing.Point(0, 0)
+        Me.txtMetrics.Size = New System.Drawing.Size(240, 36)
+        Me.txtMetrics.Dock = System.Windows.Forms.DockStyle.Top
+        Me.tabSettings.Controls.Add(Me.txtMetrics)
         '
-        'rlblPricePerLiter
+        'rlblMetrics
         '
-        Me.rlblPricePerLiter.Name = "rlblPricePerLiter"
-        Me.rlblPricePerLiter.Text = "Price p. litre"
-        Me.rlblPricePerLiter.Location = New System.Drawing.Point(3, 52)
-        Me.rlblPricePerLiter.Size = New System.Drawing.Size(90, 20)
-        Me.tabImport.Controls.Add(Me.rlblPricePerLiter)
+        Me.rlblMetrics.Name = "rlblMetrics"
+        Me.rlblMetrics.Text = "Distance unit"
+        Me.rlblMetrics.Location = New System.Drawing.Point(0, 0)
+        Me.rlblMetrics.Size = New System.Drawing.Size(240, 36)
+        Me.rlblMetrics.Dock = System.Windows.Forms.DockStyle.Top
+        Me.tabSettings.Controls.Add(Me.rlblMetrics)
         '
-        'txtPricePerLiter
+        'txtCurrency
         '
-        Me.txtPricePerLiter.Name = "txtPricePerLiter"
-        Me.txtPricePerLiter.Location = New System.Drawing.Point(95, 49)
-        Me.txtPricePerLiter.Size = New System.Drawing.Size(135, 20)
-        Me.tabImport.Controls.Add(Me.txtPricePerLiter)
+        Me.txtCurrency.Name = "txtCurrency"
+        Me.txtCurrency.Location = New System.Drawing.Point(0, 0)
+        Me.txtCurrency.Size = New System.Drawing.Size(240, 36)
+        Me.txtCurrency.Dock = System.Windows.Forms.DockStyle.Top
+        Me.tabSettings.Controls.Add(Me.txtCurrency)
         '
-        'btnImportStart
+        'rlblCurrency
         '
-        Me.btnImportStart.Name = "btnImportStart"
-        Me.btnImportStart.Text = "Add at averages"
-        Me.btnImportStart.Location = New System.Drawing.Point(3, 73)
-        Me.btnImportStart.Size = New System.Drawing.Size(112, 24)
-        Me.tabImport.Controls.Add(Me.btnImportStart)
-        '
-        'btnClearTable
-        '
-        Me.btnClearTable.Name = "btnClearTable"
-        Me.btnClearTable.Text = "Clear"
-        Me.btnClearTable.Location = New System.Drawing.Point(118, 73)
-        Me.btnClearTable.Size = New System.Drawing.Size(112, 24)
-        Me.tabImport.Controls.Add(Me.btnClearTable)
-        '
-        'btnExportCSV
-        '
-        Me.btnExportCSV.Name = "btnExportCSV"
-        Me.btnExportCSV.Text = "Export CSV"
-        Me.btnExportCSV.Location = New System.Drawing.Point(3, 99)
-        Me.btnExportCSV.Size = New System.Drawing.Size(112, 24)
-        Me.tabImport.Controls.Add(Me.btnExportCSV)
-        '
-        'btnSettings
-        '
-        Me.btnSettings.Name = "btnSettings"
-        Me.btnSettings.Text = "Settings"
-        Me.btnSettings.Location = New System.Drawing.Point(118, 99)
-        Me.btnSettings.Size = New System.Drawing.Size(112, 24)
-        Me.tabImport.Controls.Add(Me.btnSettings)
-        '
-        'rbtnDraw1
-        '
-        Me.rbtnDraw1.Name = "rbtnDraw1"
-        Me.rbtnDraw1.Text = "Show data"
-        Me.rbtnDraw1.Location = New System.Drawing.Point(3, 125)
-        Me.rbtnDraw1.Size = New System.Drawing.Size(110, 20)
-        Me.rbtnDraw1.Checked = True
-        Me.tabImport.Controls.Add(Me.rbtnDraw1)
-        '
-        'rbtnDraw2
-        '
-        Me.rbtnDraw2.Name = "rbtnDraw2"
-        Me.rbtnDraw2.Text = "Hide data"
-        Me.rbtnDraw2.Location = New System.Drawing.Point(118, 125)
-        Me.rbtnDraw2.Size = New System.Drawing.Size(110, 20)
-        Me.tabImport.Controls.Add(Me.rbtnDraw2)
-        '
-        'rlblCount
-        '
-        Me.rlblCount.Name = "rlblCount"
-        Me.rlblCount.Location = New System.Drawing.Point(3, 147)
-        Me.rlblCount.Size = New System.Drawing.Size(226, 16)
-        Me.tabImport.Controls.Add(Me.rlblCount)
+        Me.rlblCurrency.Name = "rlblCurrency"
+        Me.rlblCurrency.Text = "Currency"
+        Me.rlblCurrency.Location = New System.Drawing.Point(0, 0)
+        Me.rlblCurrency.Size = New System.Drawing.Size(240, 36)
+        Me.rlblCurrency.Dock = System.Windows.Forms.DockStyle.Top
+        Me.tabSettings.Controls.Add(Me.rlblCurrency)
         '
         'pnlData
         '
         Me.pnlData.Name = "pnlData"
-        Me.pnlData.Location = New System.Drawing.Point(3, 165)
-        Me.pnlData.Size = New System.Drawing.Size(226, 68)
+        Me.pnlData.Location = New System.Drawing.Point(0, 0)
+        Me.pnlData.Size = New System.Drawing.Size(240, 36)
+        Me.pnlData.Dock = System.Windows.Forms.DockStyle.Fill
         Me.tabImport.Controls.Add(Me.pnlData)
         '
         'boxData
         '
         Me.boxData.Name = "boxData"
         Me.boxData.Location = New System.Drawing.Point(0, 0)
-        Me.boxData.Size = New System.Drawing.Size(226, 68)
+        Me.boxData.Size = New System.Drawing.Size(240, 36)
         Me.boxData.Dock = System.Windows.Forms.DockStyle.Fill
         Me.boxData.Multiline = True
         Me.boxData.ReadOnly = True
         Me.boxData.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
         Me.pnlData.Controls.Add(Me.boxData)
+        '
+        'rlblCount
+        '
+        Me.rlblCount.Name = "rlblCount"
+        Me.rlblCount.Location = New System.Drawing.Point(0, 0)
+        Me.rlblCount.Size = New System.Drawing.Size(240, 36)
+        Me.rlblCount.Dock = System.Windows.Forms.DockStyle.Top
+        Me.tabImport.Controls.Add(Me.rlblCount)
+        '
+        'rbtnDraw2
+        '
+        Me.rbtnDraw2.Name = "rbtnDraw2"
+        Me.rbtnDraw2.Text = "Hide data"
+        Me.rbtnDraw2.Location = New System.Drawing.Point(0, 0)
+        Me.rbtnDraw2.Size = New System.Drawing.Size(240, 36)
+        Me.rbtnDraw2.Dock = System.Windows.Forms.DockStyle.Top
+        Me.tabImport.Controls.Add(Me.rbtnDraw2)
+        '
+        'rbtnDraw1
+        '
+        Me.rbtnDraw1.Name = "rbtnDraw1"
+        Me.rbtnDraw1.Text = "Show data"
+        Me.rbtnDraw1.Location = New System.Drawing.Point(0, 0)
+        Me.rbtnDraw1.Size = New System.Drawing.Size(240, 36)
+        Me.rbtnDraw1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.rbtnDraw1.Checked = True
+        Me.tabImport.Controls.Add(Me.rbtnDraw1)
+        '
+        'btnSettings
+        '
+        Me.btnSettings.Name = "btnSettings"
+        Me.btnSettings.Text = "Settings"
+        Me.btnSettings.Location = New System.Drawing.Point(0, 0)
+        Me.btnSettings.Size = New System.Drawing.Size(240, 36)
+        Me.btnSettings.Dock = System.Windows.Forms.DockStyle.Top
+        Me.tabImport.Controls.Add(Me.btnSettings)
+        '
+        'btnExportCSV
+        '
+        Me.btnExportCSV.Name = "btnExportCSV"
+        Me.btnExportCSV.Text = "Export CSV"
+        Me.btnExportCSV.Location = New System.Drawing.Point(0, 0)
+        Me.btnExportCSV.Size = New System.Drawing.Size(240, 36)
+        Me.btnExportCSV.Dock = System.Windows.Forms.DockStyle.Top
+        Me.tabImport.Controls.Add(Me.btnExportCSV)
+        '
+        'btnClearTable
+        '
+        Me.btnClearTable.Name = "btnClearTable"
+        Me.btnClearTable.Text = "Clear"
+        Me.btnClearTable.Location = New System.Drawing.Point(0, 0)
+        Me.btnClearTable.Size = New System.Drawing.Size(240, 36)
+        Me.btnClearTable.Dock = System.Windows.Forms.DockStyle.Top
+        Me.tabImport.Controls.Add(Me.btnClearTable)
+        '
+        'btnImportStart
+        '
+        Me.btnImportStart.Name = "btnImportStart"
+        Me.btnImportStart.Text = "Add at the averages"
+        Me.btnImportStart.Location = New System.Drawing.Point(0, 0)
+        Me.btnImportStart.Size = New System.Drawing.Size(240, 36)
+        Me.btnImportStart.Dock = System.Windows.Forms.DockStyle.Top
+        Me.tabImport.Controls.Add(Me.btnImportStart)
+        '
+        'txtPricePerLiter
+        '
+        Me.txtPricePerLiter.Name = "txtPricePerLiter"
+        Me.txtPricePerLiter.Location = New System.Drawing.Point(0, 0)
+        Me.txtPricePerLiter.Size = New System.Drawing.Size(240, 36)
+        Me.txtPricePerLiter.Dock = System.Windows.Forms.DockStyle.Top
+        Me.tabImport.Controls.Add(Me.txtPricePerLiter)
+        '
+        'rlblPricePerLiter
+        '
+        Me.rlblPricePerLiter.Name = "rlblPricePerLiter"
+        Me.rlblPricePerLiter.Text = "Price per litre"
+        Me.rlblPricePerLiter.Location = New System.Drawing.Point(0, 0)
+        Me.rlblPricePerLiter.Size = New System.Drawing.Size(240, 36)
+        Me.rlblPricePerLiter.Dock = System.Windows.Forms.DockStyle.Top
+        Me.tabImport.Controls.Add(Me.rlblPricePerLiter)
+        '
+        'txtPriceAmount
+        '
+        Me.txtPriceAmount.Name = "txtPriceAmount"
+        Me.txtPriceAmount.Location = New System.Drawing.Point(0, 0)
+        Me.txtPriceAmount.Size = New System.Drawing.Size(240, 36)
+        Me.txtPriceAmount.Dock = System.Windows.Forms.DockStyle.Top
+        Me.tabImport.Controls.Add(Me.txtPriceAmount)
+        '
+        'rlblPriceAmount
+        '
+        Me.rlblPriceAmount.Name = "rlblPriceAmount"
+        Me.rlblPriceAmount.Text = "Price amount"
+        Me.rlblPriceAmount.Location = New System.Drawing.Point(0, 0)
+        Me.rlblPriceAmount.Size = New System.Drawing.Size(240, 36)
+        Me.rlblPriceAmount.Dock = System.Windows.Forms.DockStyle.Top
+        Me.tabImport.Controls.Add(Me.rlblPriceAmount)
+        '
+        'txtFuelAmount
+        '
+        Me.txtFuelAmount.Name = "txtFuelAmount"
+        Me.txtFuelAmount.Location = New System.Drawing.Point(0, 0)
+        Me.txtFuelAmount.Size = New System.Drawing.Size(240, 36)
+        Me.txtFuelAmount.Dock = System.Windows.Forms.DockStyle.Top
+        Me.tabImport.Controls.Add(Me.txtFuelAmount)
+        '
+        'rlblFuelAmount
+        '
+        Me.rlblFuelAmount.Name = "rlblFuelAmount"
+        Me.rlblFuelAmount.Text = "Fuel amount"
+        Me.rlblFuelAmount.Location = New System.Drawing.Point(0, 0)
+        Me.rlblFuelAmount.Size = New System.Drawing.Size(240, 36)
+        Me.rlblFuelAmount.Dock = System.Windows.Forms.DockStyle.Top
+        Me.tabImport.Controls.Add(Me.rlblFuelAmount)
         '
         'picGraph
         '
@@ -694,8 +718,8 @@ Partial Class frmFuel
         'pnlInformation
         '
         Me.pnlInformation.Name = "pnlInformation"
-        Me.pnlInformation.Location = New System.Drawing.Point(0, 24)
-        Me.pnlInformation.Size = New System.Drawing.Size(240, 214)
+        Me.pnlInformation.Location = New System.Drawing.Point(0, 0)
+        Me.pnlInformation.Size = New System.Drawing.Size(240, 238)
         Me.pnlInformation.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnlInformation.AutoScroll = True
         Me.tabInfo.Controls.Add(Me.pnlInformation)
@@ -705,7 +729,7 @@ Partial Class frmFuel
         Me.btnShowInfo.Name = "btnShowInfo"
         Me.btnShowInfo.Text = "Show/Hide information"
         Me.btnShowInfo.Location = New System.Drawing.Point(0, 0)
-        Me.btnShowInfo.Size = New System.Drawing.Size(240, 24)
+        Me.btnShowInfo.Size = New System.Drawing.Size(240, 36)
         Me.btnShowInfo.Dock = System.Windows.Forms.DockStyle.Top
         Me.tabInfo.Controls.Add(Me.btnShowInfo)
         '
@@ -713,270 +737,270 @@ Partial Class frmFuel
         '
         Me.rlblCountStat.Name = "rlblCountStat"
         Me.rlblCountStat.Location = New System.Drawing.Point(0, 0)
-        Me.rlblCountStat.Size = New System.Drawing.Size(232, 16)
+        Me.rlblCountStat.Size = New System.Drawing.Size(616, 36)
         Me.pnlInformation.Controls.Add(Me.rlblCountStat)
         '
         'rlblDistance
         '
         Me.rlblDistance.Name = "rlblDistance"
         Me.rlblDistance.Text = "Dist."
-        Me.rlblDistance.Location = New System.Drawing.Point(40, 18)
-        Me.rlblDistance.Size = New System.Drawing.Size(32, 16)
+        Me.rlblDistance.Location = New System.Drawing.Point(88, 36)
+        Me.rlblDistance.Size = New System.Drawing.Size(88, 36)
         Me.pnlInformation.Controls.Add(Me.rlblDistance)
         '
         'rlblFuel
         '
         Me.rlblFuel.Name = "rlblFuel"
         Me.rlblFuel.Text = "Fuel"
-        Me.rlblFuel.Location = New System.Drawing.Point(72, 18)
-        Me.rlblFuel.Size = New System.Drawing.Size(32, 16)
+        Me.rlblFuel.Location = New System.Drawing.Point(176, 36)
+        Me.rlblFuel.Size = New System.Drawing.Size(88, 36)
         Me.pnlInformation.Controls.Add(Me.rlblFuel)
         '
         'rlblPrice
         '
         Me.rlblPrice.Name = "rlblPrice"
         Me.rlblPrice.Text = "Price"
-        Me.rlblPrice.Location = New System.Drawing.Point(104, 18)
-        Me.rlblPrice.Size = New System.Drawing.Size(32, 16)
+        Me.rlblPrice.Location = New System.Drawing.Point(264, 36)
+        Me.rlblPrice.Size = New System.Drawing.Size(88, 36)
         Me.pnlInformation.Controls.Add(Me.rlblPrice)
         '
         'rlblPricePL
         '
         Me.rlblPricePL.Name = "rlblPricePL"
-        Me.rlblPricePL.Text = "P.p.l"
-        Me.rlblPricePL.Location = New System.Drawing.Point(136, 18)
-        Me.rlblPricePL.Size = New System.Drawing.Size(32, 16)
+        Me.rlblPricePL.Text = "P. p. l"
+        Me.rlblPricePL.Location = New System.Drawing.Point(352, 36)
+        Me.rlblPricePL.Size = New System.Drawing.Size(88, 36)
         Me.pnlInformation.Controls.Add(Me.rlblPricePL)
         '
         'rlblLPer100
         '
         Me.rlblLPer100.Name = "rlblLPer100"
-        Me.rlblLPer100.Text = "l.p.100"
-        Me.rlblLPer100.Location = New System.Drawing.Point(168, 18)
-        Me.rlblLPer100.Size = New System.Drawing.Size(32, 16)
+        Me.rlblLPer100.Text = "l/100"
+        Me.rlblLPer100.Location = New System.Drawing.Point(440, 36)
+        Me.rlblLPer100.Size = New System.Drawing.Size(88, 36)
         Me.pnlInformation.Controls.Add(Me.rlblLPer100)
         '
         'rlblDateTime
         '
         Me.rlblDateTime.Name = "rlblDateTime"
         Me.rlblDateTime.Text = "Days"
-        Me.rlblDateTime.Location = New System.Drawing.Point(200, 18)
-        Me.rlblDateTime.Size = New System.Drawing.Size(32, 16)
+        Me.rlblDateTime.Location = New System.Drawing.Point(528, 36)
+        Me.rlblDateTime.Size = New System.Drawing.Size(88, 36)
         Me.pnlInformation.Controls.Add(Me.rlblDateTime)
         '
         'pnlSums
         '
         Me.pnlSums.Name = "pnlSums"
-        Me.pnlSums.Location = New System.Drawing.Point(0, 36)
-        Me.pnlSums.Size = New System.Drawing.Size(232, 20)
+        Me.pnlSums.Location = New System.Drawing.Point(0, 72)
+        Me.pnlSums.Size = New System.Drawing.Size(616, 36)
         Me.pnlInformation.Controls.Add(Me.pnlSums)
         '
         'rlblSums
         '
         Me.rlblSums.Name = "rlblSums"
         Me.rlblSums.Text = "Sum"
-        Me.rlblSums.Location = New System.Drawing.Point(0, 2)
-        Me.rlblSums.Size = New System.Drawing.Size(40, 16)
+        Me.rlblSums.Location = New System.Drawing.Point(0, 0)
+        Me.rlblSums.Size = New System.Drawing.Size(88, 36)
         Me.pnlSums.Controls.Add(Me.rlblSums)
         '
         'rlblDistanceSum
         '
         Me.rlblDistanceSum.Name = "rlblDistanceSum"
-        Me.rlblDistanceSum.Location = New System.Drawing.Point(40, 2)
-        Me.rlblDistanceSum.Size = New System.Drawing.Size(32, 16)
+        Me.rlblDistanceSum.Location = New System.Drawing.Point(88, 0)
+        Me.rlblDistanceSum.Size = New System.Drawing.Size(88, 36)
         Me.pnlSums.Controls.Add(Me.rlblDistanceSum)
         '
         'rlblFuelSum
         '
         Me.rlblFuelSum.Name = "rlblFuelSum"
-        Me.rlblFuelSum.Location = New System.Drawing.Point(72, 2)
-        Me.rlblFuelSum.Size = New System.Drawing.Size(32, 16)
+        Me.rlblFuelSum.Location = New System.Drawing.Point(176, 0)
+        Me.rlblFuelSum.Size = New System.Drawing.Size(88, 36)
         Me.pnlSums.Controls.Add(Me.rlblFuelSum)
         '
         'rlblPriceSum
         '
         Me.rlblPriceSum.Name = "rlblPriceSum"
-        Me.rlblPriceSum.Location = New System.Drawing.Point(104, 2)
-        Me.rlblPriceSum.Size = New System.Drawing.Size(32, 16)
+        Me.rlblPriceSum.Location = New System.Drawing.Point(264, 0)
+        Me.rlblPriceSum.Size = New System.Drawing.Size(88, 36)
         Me.pnlSums.Controls.Add(Me.rlblPriceSum)
         '
         'pnlAverage
         '
         Me.pnlAverage.Name = "pnlAverage"
-        Me.pnlAverage.Location = New System.Drawing.Point(0, 58)
-        Me.pnlAverage.Size = New System.Drawing.Size(232, 20)
+        Me.pnlAverage.Location = New System.Drawing.Point(0, 108)
+        Me.pnlAverage.Size = New System.Drawing.Size(616, 36)
         Me.pnlInformation.Controls.Add(Me.pnlAverage)
         '
         'rlblAverages
         '
         Me.rlblAverages.Name = "rlblAverages"
         Me.rlblAverages.Text = "Avg."
-        Me.rlblAverages.Location = New System.Drawing.Point(0, 2)
-        Me.rlblAverages.Size = New System.Drawing.Size(40, 16)
+        Me.rlblAverages.Location = New System.Drawing.Point(0, 0)
+        Me.rlblAverages.Size = New System.Drawing.Size(88, 36)
         Me.pnlAverage.Controls.Add(Me.rlblAverages)
         '
         'rlblDistanceAVG
         '
         Me.rlblDistanceAVG.Name = "rlblDistanceAVG"
-        Me.rlblDistanceAVG.Location = New System.Drawing.Point(40, 2)
-        Me.rlblDistanceAVG.Size = New System.Drawing.Size(32, 16)
+        Me.rlblDistanceAVG.Location = New System.Drawing.Point(88, 0)
+        Me.rlblDistanceAVG.Size = New System.Drawing.Size(88, 36)
         Me.pnlAverage.Controls.Add(Me.rlblDistanceAVG)
         '
         'rlblFuelAVG
         '
         Me.rlblFuelAVG.Name = "rlblFuelAVG"
-        Me.rlblFuelAVG.Location = New System.Drawing.Point(72, 2)
-        Me.rlblFuelAVG.Size = New System.Drawing.Size(32, 16)
+        Me.rlblFuelAVG.Location = New System.Drawing.Point(176, 0)
+        Me.rlblFuelAVG.Size = New System.Drawing.Size(88, 36)
         Me.pnlAverage.Controls.Add(Me.rlblFuelAVG)
         '
         'rlblPriceAVG
         '
         Me.rlblPriceAVG.Name = "rlblPriceAVG"
-        Me.rlblPriceAVG.Location = New System.Drawing.Point(104, 2)
-        Me.rlblPriceAVG.Size = New System.Drawing.Size(32, 16)
+        Me.rlblPriceAVG.Location = New System.Drawing.Point(264, 0)
+        Me.rlblPriceAVG.Size = New System.Drawing.Size(88, 36)
         Me.pnlAverage.Controls.Add(Me.rlblPriceAVG)
         '
         'rlblPricePLAVG
         '
         Me.rlblPricePLAVG.Name = "rlblPricePLAVG"
-        Me.rlblPricePLAVG.Location = New System.Drawing.Point(136, 2)
-        Me.rlblPricePLAVG.Size = New System.Drawing.Size(32, 16)
+        Me.rlblPricePLAVG.Location = New System.Drawing.Point(352, 0)
+        Me.rlblPricePLAVG.Size = New System.Drawing.Size(88, 36)
         Me.pnlAverage.Controls.Add(Me.rlblPricePLAVG)
         '
         'rlblLPer100AVG
         '
         Me.rlblLPer100AVG.Name = "rlblLPer100AVG"
-        Me.rlblLPer100AVG.Location = New System.Drawing.Point(168, 2)
-        Me.rlblLPer100AVG.Size = New System.Drawing.Size(32, 16)
+        Me.rlblLPer100AVG.Location = New System.Drawing.Point(440, 0)
+        Me.rlblLPer100AVG.Size = New System.Drawing.Size(88, 36)
         Me.pnlAverage.Controls.Add(Me.rlblLPer100AVG)
         '
         'rlblLengthAVG
         '
         Me.rlblLengthAVG.Name = "rlblLengthAVG"
-        Me.rlblLengthAVG.Location = New System.Drawing.Point(200, 2)
-        Me.rlblLengthAVG.Size = New System.Drawing.Size(32, 16)
+        Me.rlblLengthAVG.Location = New System.Drawing.Point(528, 0)
+        Me.rlblLengthAVG.Size = New System.Drawing.Size(88, 36)
         Me.pnlAverage.Controls.Add(Me.rlblLengthAVG)
         '
         'pnlMin
         '
         Me.pnlMin.Name = "pnlMin"
-        Me.pnlMin.Location = New System.Drawing.Point(0, 80)
-        Me.pnlMin.Size = New System.Drawing.Size(232, 20)
+        Me.pnlMin.Location = New System.Drawing.Point(0, 144)
+        Me.pnlMin.Size = New System.Drawing.Size(616, 36)
         Me.pnlInformation.Controls.Add(Me.pnlMin)
         '
         'rlblMin
         '
         Me.rlblMin.Name = "rlblMin"
         Me.rlblMin.Text = "Min"
-        Me.rlblMin.Location = New System.Drawing.Point(0, 2)
-        Me.rlblMin.Size = New System.Drawing.Size(40, 16)
+        Me.rlblMin.Location = New System.Drawing.Point(0, 0)
+        Me.rlblMin.Size = New System.Drawing.Size(88, 36)
         Me.pnlMin.Controls.Add(Me.rlblMin)
         '
         'rlblDistanceMin
         '
         Me.rlblDistanceMin.Name = "rlblDistanceMin"
-        Me.rlblDistanceMin.Location = New System.Drawing.Point(40, 2)
-        Me.rlblDistanceMin.Size = New System.Drawing.Size(32, 16)
+        Me.rlblDistanceMin.Location = New System.Drawing.Point(88, 0)
+        Me.rlblDistanceMin.Size = New System.Drawing.Size(88, 36)
         Me.pnlMin.Controls.Add(Me.rlblDistanceMin)
         '
         'rlblFuelMin
         '
         Me.rlblFuelMin.Name = "rlblFuelMin"
-        Me.rlblFuelMin.Location = New System.Drawing.Point(72, 2)
-        Me.rlblFuelMin.Size = New System.Drawing.Size(32, 16)
+        Me.rlblFuelMin.Location = New System.Drawing.Point(176, 0)
+        Me.rlblFuelMin.Size = New System.Drawing.Size(88, 36)
         Me.pnlMin.Controls.Add(Me.rlblFuelMin)
         '
         'rlblPriceMin
         '
         Me.rlblPriceMin.Name = "rlblPriceMin"
-        Me.rlblPriceMin.Location = New System.Drawing.Point(104, 2)
-        Me.rlblPriceMin.Size = New System.Drawing.Size(32, 16)
+        Me.rlblPriceMin.Location = New System.Drawing.Point(264, 0)
+        Me.rlblPriceMin.Size = New System.Drawing.Size(88, 36)
         Me.pnlMin.Controls.Add(Me.rlblPriceMin)
         '
         'rlblPricePLMin
         '
         Me.rlblPricePLMin.Name = "rlblPricePLMin"
-        Me.rlblPricePLMin.Location = New System.Drawing.Point(136, 2)
-        Me.rlblPricePLMin.Size = New System.Drawing.Size(32, 16)
+        Me.rlblPricePLMin.Location = New System.Drawing.Point(352, 0)
+        Me.rlblPricePLMin.Size = New System.Drawing.Size(88, 36)
         Me.pnlMin.Controls.Add(Me.rlblPricePLMin)
         '
         'rlblLPer100Min
         '
         Me.rlblLPer100Min.Name = "rlblLPer100Min"
-        Me.rlblLPer100Min.Location = New System.Drawing.Point(168, 2)
-        Me.rlblLPer100Min.Size = New System.Drawing.Size(32, 16)
+        Me.rlblLPer100Min.Location = New System.Drawing.Point(440, 0)
+        Me.rlblLPer100Min.Size = New System.Drawing.Size(88, 36)
         Me.pnlMin.Controls.Add(Me.rlblLPer100Min)
         '
         'rlblLengthMin
         '
         Me.rlblLengthMin.Name = "rlblLengthMin"
-        Me.rlblLengthMin.Location = New System.Drawing.Point(200, 2)
-        Me.rlblLengthMin.Size = New System.Drawing.Size(32, 16)
+        Me.rlblLengthMin.Location = New System.Drawing.Point(528, 0)
+        Me.rlblLengthMin.Size = New System.Drawing.Size(88, 36)
         Me.pnlMin.Controls.Add(Me.rlblLengthMin)
         '
         'pnlMax
         '
         Me.pnlMax.Name = "pnlMax"
-        Me.pnlMax.Location = New System.Drawing.Point(0, 102)
-        Me.pnlMax.Size = New System.Drawing.Size(232, 20)
+        Me.pnlMax.Location = New System.Drawing.Point(0, 180)
+        Me.pnlMax.Size = New System.Drawing.Size(616, 36)
         Me.pnlInformation.Controls.Add(Me.pnlMax)
         '
         'rlblMax
         '
         Me.rlblMax.Name = "rlblMax"
         Me.rlblMax.Text = "Max"
-        Me.rlblMax.Location = New System.Drawing.Point(0, 2)
-        Me.rlblMax.Size = New System.Drawing.Size(40, 16)
+        Me.rlblMax.Location = New System.Drawing.Point(0, 0)
+        Me.rlblMax.Size = New System.Drawing.Size(88, 36)
         Me.pnlMax.Controls.Add(Me.rlblMax)
         '
         'rlblDistanceMax
         '
         Me.rlblDistanceMax.Name = "rlblDistanceMax"
-        Me.rlblDistanceMax.Location = New System.Drawing.Point(40, 2)
-        Me.rlblDistanceMax.Size = New System.Drawing.Size(32, 16)
+        Me.rlblDistanceMax.Location = New System.Drawing.Point(88, 0)
+        Me.rlblDistanceMax.Size = New System.Drawing.Size(88, 36)
         Me.pnlMax.Controls.Add(Me.rlblDistanceMax)
         '
         'rlblFuelMax
         '
         Me.rlblFuelMax.Name = "rlblFuelMax"
-        Me.rlblFuelMax.Location = New System.Drawing.Point(72, 2)
-        Me.rlblFuelMax.Size = New System.Drawing.Size(32, 16)
+        Me.rlblFuelMax.Location = New System.Drawing.Point(176, 0)
+        Me.rlblFuelMax.Size = New System.Drawing.Size(88, 36)
         Me.pnlMax.Controls.Add(Me.rlblFuelMax)
         '
         'rlblPriceMax
         '
         Me.rlblPriceMax.Name = "rlblPriceMax"
-        Me.rlblPriceMax.Location = New System.Drawing.Point(104, 2)
-        Me.rlblPriceMax.Size = New System.Drawing.Size(32, 16)
+        Me.rlblPriceMax.Location = New System.Drawing.Point(264, 0)
+        Me.rlblPriceMax.Size = New System.Drawing.Size(88, 36)
         Me.pnlMax.Controls.Add(Me.rlblPriceMax)
         '
         'rlblPricePLMax
         '
         Me.rlblPricePLMax.Name = "rlblPricePLMax"
-        Me.rlblPricePLMax.Location = New System.Drawing.Point(136, 2)
-        Me.rlblPricePLMax.Size = New System.Drawing.Size(32, 16)
+        Me.rlblPricePLMax.Location = New System.Drawing.Point(352, 0)
+        Me.rlblPricePLMax.Size = New System.Drawing.Size(88, 36)
         Me.pnlMax.Controls.Add(Me.rlblPricePLMax)
         '
         'rlblLPer100Max
         '
         Me.rlblLPer100Max.Name = "rlblLPer100Max"
-        Me.rlblLPer100Max.Location = New System.Drawing.Point(168, 2)
-        Me.rlblLPer100Max.Size = New System.Drawing.Size(32, 16)
+        Me.rlblLPer100Max.Location = New System.Drawing.Point(440, 0)
+        Me.rlblLPer100Max.Size = New System.Drawing.Size(88, 36)
         Me.pnlMax.Controls.Add(Me.rlblLPer100Max)
         '
         'rlblLengthMax
         '
         Me.rlblLengthMax.Name = "rlblLengthMax"
-        Me.rlblLengthMax.Location = New System.Drawing.Point(200, 2)
-        Me.rlblLengthMax.Size = New System.Drawing.Size(32, 16)
+        Me.rlblLengthMax.Location = New System.Drawing.Point(528, 0)
+        Me.rlblLengthMax.Size = New System.Drawing.Size(88, 36)
         Me.pnlMax.Controls.Add(Me.rlblLengthMax)
         '
         'btnAbout
         '
         Me.btnAbout.Name = "btnAbout"
         Me.btnAbout.Text = "About"
-        Me.btnAbout.Location = New System.Drawing.Point(0, 214)
-        Me.btnAbout.Size = New System.Drawing.Size(240, 24)
+        Me.btnAbout.Location = New System.Drawing.Point(0, 0)
+        Me.btnAbout.Size = New System.Drawing.Size(240, 36)
         Me.btnAbout.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.tabExit.Controls.Add(Me.btnAbout)
         '
@@ -984,8 +1008,8 @@ Partial Class frmFuel
         '
         Me.btnBack2.Name = "btnBack2"
         Me.btnBack2.Text = "Back"
-        Me.btnBack2.Location = New System.Drawing.Point(0, 80)
-        Me.btnBack2.Size = New System.Drawing.Size(240, 20)
+        Me.btnBack2.Location = New System.Drawing.Point(0, 0)
+        Me.btnBack2.Size = New System.Drawing.Size(240, 36)
         Me.btnBack2.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.pnlAbout.Controls.Add(Me.btnBack2)
         '

@@ -139,8 +139,8 @@ Module mdlGraphics
             End With
             ' The number is the one the delete question names.
             BackBuffer.DrawString(CStr(Entry + 1), frmFuel.Font, BlackDrawingBrush, Margin, RowTop + Margin)
-            BackBuffer.DrawString(ConstTempString, frmFuel.Font, BlackDrawingBrush, Margin + NumberWidth, RowTop + Margin)
-            BackBuffer.DrawString(Values, frmFuel.Font, BlackDrawingBrush, Margin + NumberWidth + ConstTempSize.Width, RowTop + Margin)
+            BackBuffer.DrawString(ConstTempString, frmFuel.Font, BlackDrawingBrush, 2 * Margin + NumberWidth, RowTop + Margin)
+            BackBuffer.DrawString(Values, frmFuel.Font, BlackDrawingBrush, 2 * Margin + NumberWidth + ConstTempSize.Width, RowTop + Margin)
         Next
     End Sub
     ''' <summary>

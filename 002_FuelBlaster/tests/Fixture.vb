@@ -56,5 +56,6 @@ Friend Module Fixture
                 If Image.GetPixel(X, Y).ToArgb() = Colour.ToArgb() Then Pixels += 1
             Next
         Next
+        Return Pixels
     End Function
 End Module
