@@ -6,9 +6,10 @@ Partial Public Class frmFuel
     Public HighlightSum, HighlightAverage, HighlightMin, HighlightMax As Boolean
 
     ''' <summary>
-    ''' Only non-negative numbers survive, and an empty box is left as it is. A rejected edit removes the character left of the caret,
-    ''' or the selection if it is longer, so typing "x" after "12" leaves "12". Setting Text raises
-    ''' TextChanged again, so this runs once more on the result.
+    ''' Only non-negative numbers survive, and an empty box is left as it is. A rejected edit
+    ''' removes the character left of the caret, or the selection if it is longer, so typing "x"
+    ''' after "12" leaves "12". Setting Text raises TextChanged again, so this runs once more on the
+    ''' result.
     ''' </summary>
     Sub ParseTextbox(ByVal sender As Object)
         If DirectCast(sender, TextBox).Text <> "" AndAlso (Not IsNumeric(DirectCast(sender, TextBox).Text) OrElse DirectCast(sender, TextBox).Text.StartsWith("-")) Then
