@@ -58,7 +58,16 @@ Namespace System.Data.SqlServerCe
             Return Command.ExecuteScalar()
         End Function
 
+        ''' <summary>
+        ''' Like SQL Server Compact's float, refuses a NaN or infinite Double: it throws and stores
+        ''' nothing.
+        ''' </summary>
         Public Function ExecuteNonQuery() As Integer
+            For Each Parameter As SqliteParameter In Command.Parameters
+                If TypeOf Parameter.Value Is Double AndAlso (Double.IsNaN(Parameter.Value) OrElse Double.IsInfinity(Parameter.Value)) Then
+                    Throw New OverflowException("The value of " & Parameter.ParameterName & " is not a number that a float column can hold.")
+                End If
+            Next
             Return Command.ExecuteNonQuery()
         End Function
     End Class

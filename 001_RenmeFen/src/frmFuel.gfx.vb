@@ -444,9 +444,10 @@ Module mdlGraphics
             ButtonDrawingRightSize.Height = InnerDrawSize.Height
             ButtonDrawingBottomSize.Width = GraphDrawingSize.Width - 2 * Config(9)
         End If
-        ' Five buttons on each side split the space evenly.
-        ButtonRightItemHeight = CInt(ButtonDrawingRightSize.Height / 5)
-        ButtonBottomItemWidth = CInt(ButtonDrawingBottomSize.Width / 5)
+        ' Five buttons on each side split the space evenly, rounded up, so that a tap at the far
+        ' edge still falls on the fifth button.
+        ButtonRightItemHeight = CInt(Math.Ceiling(ButtonDrawingRightSize.Height / 5))
+        ButtonBottomItemWidth = CInt(Math.Ceiling(ButtonDrawingBottomSize.Width / 5))
         For ButtonID = 0 To 4 'All Lines through 
 
             ' The selected count is drawn outlined and the rest filled with text in the background

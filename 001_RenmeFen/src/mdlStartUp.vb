@@ -100,9 +100,9 @@ Module mdlStartUp
         For i As Integer = 0 To 4
             VisibleGraphSize(i) = BackBuffer.MeasureString(VisibleGraphArray(i), frmFuel.Font)
         Next
-        ' Measuring four line breaks and dividing by four averages the spacing. For example, a
-        ' 60-pixel measure gives 15 per line.
-        FontLineHeight = BackBuffer.MeasureString(vbCrLf & vbCrLf & vbCrLf & vbCrLf, frmFuel.Font).Height / 4
+        ' Measuring four lines of text and dividing by four averages the spacing. For example, a
+        ' 48-pixel measure gives 12 per line.
+        FontLineHeight = BackBuffer.MeasureString("0" & vbCrLf & "0" & vbCrLf & "0" & vbCrLf & "0", frmFuel.Font).Height / 4
         ConstTempString = "Distance: " & vbCrLf & _
                           "Fuel: " & vbCrLf & _
                           "Price: " & vbCrLf & _

@@ -89,4 +89,36 @@ Public Class RuleTests
         Assert.Equal(2, CurrentAboutPosition)
     End Sub
 
+    <Fact>
+    Public Sub StatisticsLabelsStandOnTheRowsOfTheirValues()
+        Start()
+        ' Row 10 ("d left") holds its values at 2 + 10 * 2 * FontLineHeight; its label is the 19th
+        ' line of StatText, drawn from 2 * FontLineHeight down.
+        Dim Top As Integer = CInt(2 + 10 * 2 * FontLineHeight)
+        Dim LabelPixels As Integer = 0
+        For Y As Integer = Top To CInt(Top + FontLineHeight) - 1
+            For X As Integer = 0 To CInt(StatTextSize.Width) - 1
+                If BufferBitMap(MenuLoc.Stats).GetPixel(X, Y).ToArgb() <> BackgroundColor.ToArgb() Then LabelPixels += 1
+            Next
+        Next
+        Assert.True(LabelPixels > 0)
+    End Sub
+
+    <Fact>
+    Public Sub TapsAtTheFarEdgesOfTheGraphButtonsHitTheFifthButton()
+        Start()
+        AddEntries(5)
+        MenuTap(MenuLoc.Graph)
+        Tap(InnerDrawSize.Width - 1, GraphDrawingSize.Height + 5)
+        Assert.False(ShowGraph(4))
+        Assert.True(ShowGraph(3))
+        ' In a wide window the right buttons span the whole height; the fifth shows all entries.
+        Form.Width = 800
+        Form.Height = 403
+        Tap(InnerDrawSize.Width - 5, 5)
+        Assert.Equal(3, MaxGraphItems)
+        Tap(InnerDrawSize.Width - 5, InnerDrawSize.Height - 1)
+        Assert.Equal(FuelList.Length - 1, MaxGraphItems)
+    End Sub
+
 End Class

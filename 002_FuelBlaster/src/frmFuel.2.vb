@@ -7,13 +7,13 @@ Partial Public Class frmFuel
 
     ''' <summary>
     ''' Only non-negative numbers survive, and an empty box is left as it is. A rejected edit
-    ''' removes the character left of the caret, or the selection if it is longer, so typing "x"
-    ''' after "12" leaves "12". Setting Text raises TextChanged again, so this runs once more on the
-    ''' result.
+    ''' removes the character left of the caret (the first one with the caret at the start), or the
+    ''' selection if it is longer, so typing "x" after "12" leaves "12". Setting Text raises
+    ''' TextChanged again, so this runs once more on the result.
     ''' </summary>
     Sub ParseTextbox(ByVal sender As Object)
         If DirectCast(sender, TextBox).Text <> "" AndAlso (Not IsNumeric(DirectCast(sender, TextBox).Text) OrElse DirectCast(sender, TextBox).Text.StartsWith("-")) Then
-            DirectCast(sender, TextBox).Text = DirectCast(sender, TextBox).Text.Remove(DirectCast(sender, TextBox).SelectionStart - 1, Math.Max(1, DirectCast(sender, TextBox).SelectionLength))
+            DirectCast(sender, TextBox).Text = DirectCast(sender, TextBox).Text.Remove(Math.Max(0, DirectCast(sender, TextBox).SelectionStart - 1), Math.Max(1, DirectCast(sender, TextBox).SelectionLength))
             DirectCast(sender, TextBox).SelectionStart = mdlFunctions.GetWordEnd(DirectCast(sender, TextBox).Text)
         End If
     End Sub

@@ -737,7 +737,7 @@ Partial Class frmFuel
         '
         Me.rlblCountStat.Name = "rlblCountStat"
         Me.rlblCountStat.Location = New System.Drawing.Point(0, 0)
-        Me.rlblCountStat.Size = New System.Drawing.Size(616, 36)
+        Me.rlblCountStat.Size = New System.Drawing.Size(1144, 36)
         Me.pnlInformation.Controls.Add(Me.rlblCountStat)
         '
         'rlblDistance
@@ -745,54 +745,54 @@ Partial Class frmFuel
         Me.rlblDistance.Name = "rlblDistance"
         Me.rlblDistance.Text = "Dist."
         Me.rlblDistance.Location = New System.Drawing.Point(88, 36)
-        Me.rlblDistance.Size = New System.Drawing.Size(88, 36)
+        Me.rlblDistance.Size = New System.Drawing.Size(176, 36)
         Me.pnlInformation.Controls.Add(Me.rlblDistance)
         '
         'rlblFuel
         '
         Me.rlblFuel.Name = "rlblFuel"
         Me.rlblFuel.Text = "Fuel"
-        Me.rlblFuel.Location = New System.Drawing.Point(176, 36)
-        Me.rlblFuel.Size = New System.Drawing.Size(88, 36)
+        Me.rlblFuel.Location = New System.Drawing.Point(264, 36)
+        Me.rlblFuel.Size = New System.Drawing.Size(176, 36)
         Me.pnlInformation.Controls.Add(Me.rlblFuel)
         '
         'rlblPrice
         '
         Me.rlblPrice.Name = "rlblPrice"
         Me.rlblPrice.Text = "Price"
-        Me.rlblPrice.Location = New System.Drawing.Point(264, 36)
-        Me.rlblPrice.Size = New System.Drawing.Size(88, 36)
+        Me.rlblPrice.Location = New System.Drawing.Point(440, 36)
+        Me.rlblPrice.Size = New System.Drawing.Size(176, 36)
         Me.pnlInformation.Controls.Add(Me.rlblPrice)
         '
         'rlblPricePL
         '
         Me.rlblPricePL.Name = "rlblPricePL"
         Me.rlblPricePL.Text = "P. p. l"
-        Me.rlblPricePL.Location = New System.Drawing.Point(352, 36)
-        Me.rlblPricePL.Size = New System.Drawing.Size(88, 36)
+        Me.rlblPricePL.Location = New System.Drawing.Point(616, 36)
+        Me.rlblPricePL.Size = New System.Drawing.Size(176, 36)
         Me.pnlInformation.Controls.Add(Me.rlblPricePL)
         '
         'rlblLPer100
         '
         Me.rlblLPer100.Name = "rlblLPer100"
         Me.rlblLPer100.Text = "l/100"
-        Me.rlblLPer100.Location = New System.Drawing.Point(440, 36)
-        Me.rlblLPer100.Size = New System.Drawing.Size(88, 36)
+        Me.rlblLPer100.Location = New System.Drawing.Point(792, 36)
+        Me.rlblLPer100.Size = New System.Drawing.Size(176, 36)
         Me.pnlInformation.Controls.Add(Me.rlblLPer100)
         '
         'rlblDateTime
         '
         Me.rlblDateTime.Name = "rlblDateTime"
         Me.rlblDateTime.Text = "Days"
-        Me.rlblDateTime.Location = New System.Drawing.Point(528, 36)
-        Me.rlblDateTime.Size = New System.Drawing.Size(88, 36)
+        Me.rlblDateTime.Location = New System.Drawing.Point(968, 36)
+        Me.rlblDateTime.Size = New System.Drawing.Size(176, 36)
         Me.pnlInformation.Controls.Add(Me.rlblDateTime)
         '
         'pnlSums
         '
         Me.pnlSums.Name = "pnlSums"
         Me.pnlSums.Location = New System.Drawing.Point(0, 72)
-        Me.pnlSums.Size = New System.Drawing.Size(616, 36)
+        Me.pnlSums.Size = New System.Drawing.Size(1144, 36)
         Me.pnlInformation.Controls.Add(Me.pnlSums)
         '
         'rlblSums
@@ -807,28 +807,28 @@ Partial Class frmFuel
         '
         Me.rlblDistanceSum.Name = "rlblDistanceSum"
         Me.rlblDistanceSum.Location = New System.Drawing.Point(88, 0)
-        Me.rlblDistanceSum.Size = New System.Drawing.Size(88, 36)
+        Me.rlblDistanceSum.Size = New System.Drawing.Size(176, 36)
         Me.pnlSums.Controls.Add(Me.rlblDistanceSum)
         '
         'rlblFuelSum
         '
         Me.rlblFuelSum.Name = "rlblFuelSum"
-        Me.rlblFuelSum.Location = New System.Drawing.Point(176, 0)
-        Me.rlblFuelSum.Size = New System.Drawing.Size(88, 36)
+        Me.rlblFuelSum.Location = New System.Drawing.Point(264, 0)
+        Me.rlblFuelSum.Size = New System.Drawing.Size(176, 36)
         Me.pnlSums.Controls.Add(Me.rlblFuelSum)
         '
         'rlblPriceSum
         '
         Me.rlblPriceSum.Name = "rlblPriceSum"
-        Me.rlblPriceSum.Location = New System.Drawing.Point(264, 0)
-        Me.rlblPriceSum.Size = New System.Drawing.Size(88, 36)
+        Me.rlblPriceSum.Location = New System.Drawing.Point(440, 0)
+        Me.rlblPriceSum.Size = New System.Drawing.Size(176, 36)
         Me.pnlSums.Controls.Add(Me.rlblPriceSum)
         '
         'pnlAverage
         '
         Me.pnlAverage.Name = "pnlAverage"
         Me.pnlAverage.Location = New System.Drawing.Point(0, 108)
-        Me.pnlAverage.Size = New System.Drawing.Size(616, 36)
+        Me.pnlAverage.Size = New System.Drawing.Size(1144, 36)
         Me.pnlInformation.Controls.Add(Me.pnlAverage)
         '
         'rlblAverages
@@ -843,49 +843,49 @@ Partial Class frmFuel
         '
         Me.rlblDistanceAVG.Name = "rlblDistanceAVG"
         Me.rlblDistanceAVG.Location = New System.Drawing.Point(88, 0)
-        Me.rlblDistanceAVG.Size = New System.Drawing.Size(88, 36)
+        Me.rlblDistanceAVG.Size = New System.Drawing.Size(176, 36)
         Me.pnlAverage.Controls.Add(Me.rlblDistanceAVG)
         '
         'rlblFuelAVG
         '
         Me.rlblFuelAVG.Name = "rlblFuelAVG"
-        Me.rlblFuelAVG.Location = New System.Drawing.Point(176, 0)
-        Me.rlblFuelAVG.Size = New System.Drawing.Size(88, 36)
+        Me.rlblFuelAVG.Location = New System.Drawing.Point(264, 0)
+        Me.rlblFuelAVG.Size = New System.Drawing.Size(176, 36)
         Me.pnlAverage.Controls.Add(Me.rlblFuelAVG)
         '
         'rlblPriceAVG
         '
         Me.rlblPriceAVG.Name = "rlblPriceAVG"
-        Me.rlblPriceAVG.Location = New System.Drawing.Point(264, 0)
-        Me.rlblPriceAVG.Size = New System.Drawing.Size(88, 36)
+        Me.rlblPriceAVG.Location = New System.Drawing.Point(440, 0)
+        Me.rlblPriceAVG.Size = New System.Drawing.Size(176, 36)
         Me.pnlAverage.Controls.Add(Me.rlblPriceAVG)
         '
         'rlblPricePLAVG
         '
         Me.rlblPricePLAVG.Name = "rlblPricePLAVG"
-        Me.rlblPricePLAVG.Location = New System.Drawing.Point(352, 0)
-        Me.rlblPricePLAVG.Size = New System.Drawing.Size(88, 36)
+        Me.rlblPricePLAVG.Location = New System.Drawing.Point(616, 0)
+        Me.rlblPricePLAVG.Size = New System.Drawing.Size(176, 36)
         Me.pnlAverage.Controls.Add(Me.rlblPricePLAVG)
         '
         'rlblLPer100AVG
         '
         Me.rlblLPer100AVG.Name = "rlblLPer100AVG"
-        Me.rlblLPer100AVG.Location = New System.Drawing.Point(440, 0)
-        Me.rlblLPer100AVG.Size = New System.Drawing.Size(88, 36)
+        Me.rlblLPer100AVG.Location = New System.Drawing.Point(792, 0)
+        Me.rlblLPer100AVG.Size = New System.Drawing.Size(176, 36)
         Me.pnlAverage.Controls.Add(Me.rlblLPer100AVG)
         '
         'rlblLengthAVG
         '
         Me.rlblLengthAVG.Name = "rlblLengthAVG"
-        Me.rlblLengthAVG.Location = New System.Drawing.Point(528, 0)
-        Me.rlblLengthAVG.Size = New System.Drawing.Size(88, 36)
+        Me.rlblLengthAVG.Location = New System.Drawing.Point(968, 0)
+        Me.rlblLengthAVG.Size = New System.Drawing.Size(176, 36)
         Me.pnlAverage.Controls.Add(Me.rlblLengthAVG)
         '
         'pnlMin
         '
         Me.pnlMin.Name = "pnlMin"
         Me.pnlMin.Location = New System.Drawing.Point(0, 144)
-        Me.pnlMin.Size = New System.Drawing.Size(616, 36)
+        Me.pnlMin.Size = New System.Drawing.Size(1144, 36)
         Me.pnlInformation.Controls.Add(Me.pnlMin)
         '
         'rlblMin
@@ -900,49 +900,49 @@ Partial Class frmFuel
         '
         Me.rlblDistanceMin.Name = "rlblDistanceMin"
         Me.rlblDistanceMin.Location = New System.Drawing.Point(88, 0)
-        Me.rlblDistanceMin.Size = New System.Drawing.Size(88, 36)
+        Me.rlblDistanceMin.Size = New System.Drawing.Size(176, 36)
         Me.pnlMin.Controls.Add(Me.rlblDistanceMin)
         '
         'rlblFuelMin
         '
         Me.rlblFuelMin.Name = "rlblFuelMin"
-        Me.rlblFuelMin.Location = New System.Drawing.Point(176, 0)
-        Me.rlblFuelMin.Size = New System.Drawing.Size(88, 36)
+        Me.rlblFuelMin.Location = New System.Drawing.Point(264, 0)
+        Me.rlblFuelMin.Size = New System.Drawing.Size(176, 36)
         Me.pnlMin.Controls.Add(Me.rlblFuelMin)
         '
         'rlblPriceMin
         '
         Me.rlblPriceMin.Name = "rlblPriceMin"
-        Me.rlblPriceMin.Location = New System.Drawing.Point(264, 0)
-        Me.rlblPriceMin.Size = New System.Drawing.Size(88, 36)
+        Me.rlblPriceMin.Location = New System.Drawing.Point(440, 0)
+        Me.rlblPriceMin.Size = New System.Drawing.Size(176, 36)
         Me.pnlMin.Controls.Add(Me.rlblPriceMin)
         '
         'rlblPricePLMin
         '
         Me.rlblPricePLMin.Name = "rlblPricePLMin"
-        Me.rlblPricePLMin.Location = New System.Drawing.Point(352, 0)
-        Me.rlblPricePLMin.Size = New System.Drawing.Size(88, 36)
+        Me.rlblPricePLMin.Location = New System.Drawing.Point(616, 0)
+        Me.rlblPricePLMin.Size = New System.Drawing.Size(176, 36)
         Me.pnlMin.Controls.Add(Me.rlblPricePLMin)
         '
         'rlblLPer100Min
         '
         Me.rlblLPer100Min.Name = "rlblLPer100Min"
-        Me.rlblLPer100Min.Location = New System.Drawing.Point(440, 0)
-        Me.rlblLPer100Min.Size = New System.Drawing.Size(88, 36)
+        Me.rlblLPer100Min.Location = New System.Drawing.Point(792, 0)
+        Me.rlblLPer100Min.Size = New System.Drawing.Size(176, 36)
         Me.pnlMin.Controls.Add(Me.rlblLPer100Min)
         '
         'rlblLengthMin
         '
         Me.rlblLengthMin.Name = "rlblLengthMin"
-        Me.rlblLengthMin.Location = New System.Drawing.Point(528, 0)
-        Me.rlblLengthMin.Size = New System.Drawing.Size(88, 36)
+        Me.rlblLengthMin.Location = New System.Drawing.Point(968, 0)
+        Me.rlblLengthMin.Size = New System.Drawing.Size(176, 36)
         Me.pnlMin.Controls.Add(Me.rlblLengthMin)
         '
         'pnlMax
         '
         Me.pnlMax.Name = "pnlMax"
         Me.pnlMax.Location = New System.Drawing.Point(0, 180)
-        Me.pnlMax.Size = New System.Drawing.Size(616, 36)
+        Me.pnlMax.Size = New System.Drawing.Size(1144, 36)
         Me.pnlInformation.Controls.Add(Me.pnlMax)
         '
         'rlblMax
@@ -957,42 +957,42 @@ Partial Class frmFuel
         '
         Me.rlblDistanceMax.Name = "rlblDistanceMax"
         Me.rlblDistanceMax.Location = New System.Drawing.Point(88, 0)
-        Me.rlblDistanceMax.Size = New System.Drawing.Size(88, 36)
+        Me.rlblDistanceMax.Size = New System.Drawing.Size(176, 36)
         Me.pnlMax.Controls.Add(Me.rlblDistanceMax)
         '
         'rlblFuelMax
         '
         Me.rlblFuelMax.Name = "rlblFuelMax"
-        Me.rlblFuelMax.Location = New System.Drawing.Point(176, 0)
-        Me.rlblFuelMax.Size = New System.Drawing.Size(88, 36)
+        Me.rlblFuelMax.Location = New System.Drawing.Point(264, 0)
+        Me.rlblFuelMax.Size = New System.Drawing.Size(176, 36)
         Me.pnlMax.Controls.Add(Me.rlblFuelMax)
         '
         'rlblPriceMax
         '
         Me.rlblPriceMax.Name = "rlblPriceMax"
-        Me.rlblPriceMax.Location = New System.Drawing.Point(264, 0)
-        Me.rlblPriceMax.Size = New System.Drawing.Size(88, 36)
+        Me.rlblPriceMax.Location = New System.Drawing.Point(440, 0)
+        Me.rlblPriceMax.Size = New System.Drawing.Size(176, 36)
         Me.pnlMax.Controls.Add(Me.rlblPriceMax)
         '
         'rlblPricePLMax
         '
         Me.rlblPricePLMax.Name = "rlblPricePLMax"
-        Me.rlblPricePLMax.Location = New System.Drawing.Point(352, 0)
-        Me.rlblPricePLMax.Size = New System.Drawing.Size(88, 36)
+        Me.rlblPricePLMax.Location = New System.Drawing.Point(616, 0)
+        Me.rlblPricePLMax.Size = New System.Drawing.Size(176, 36)
         Me.pnlMax.Controls.Add(Me.rlblPricePLMax)
         '
         'rlblLPer100Max
         '
         Me.rlblLPer100Max.Name = "rlblLPer100Max"
-        Me.rlblLPer100Max.Location = New System.Drawing.Point(440, 0)
-        Me.rlblLPer100Max.Size = New System.Drawing.Size(88, 36)
+        Me.rlblLPer100Max.Location = New System.Drawing.Point(792, 0)
+        Me.rlblLPer100Max.Size = New System.Drawing.Size(176, 36)
         Me.pnlMax.Controls.Add(Me.rlblLPer100Max)
         '
         'rlblLengthMax
         '
         Me.rlblLengthMax.Name = "rlblLengthMax"
-        Me.rlblLengthMax.Location = New System.Drawing.Point(528, 0)
-        Me.rlblLengthMax.Size = New System.Drawing.Size(88, 36)
+        Me.rlblLengthMax.Location = New System.Drawing.Point(968, 0)
+        Me.rlblLengthMax.Size = New System.Drawing.Size(176, 36)
         Me.pnlMax.Controls.Add(Me.rlblLengthMax)
         '
         'btnAbout

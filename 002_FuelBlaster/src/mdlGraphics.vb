@@ -107,7 +107,8 @@ Module mdlGraphics
     ''' <summary>
     ''' Makes BackBuffer fit ItemCount and draws the Show list into it, ObjectHeight a row: row 0
     ''' the export button, row 1 the graph button with the chosen series, rows 2 and on one entry
-    ''' each, newest first. pctDraw_MouseUp reads the rows back in the same order.
+    ''' each, newest first. pctDraw_MouseUp reads the rows back in the same order. Asks for a
+    ''' redraw, so that Draw brings the other tabs up to date with the list.
     ''' </summary>
     Public Sub PreDraw()
         CreateBackBuffer()
@@ -142,6 +143,7 @@ Module mdlGraphics
             BackBuffer.DrawString(ConstTempString, frmFuel.Font, BlackDrawingBrush, 2 * Margin + NumberWidth, RowTop + Margin)
             BackBuffer.DrawString(Values, frmFuel.Font, BlackDrawingBrush, 2 * Margin + NumberWidth + ConstTempSize.Width, RowTop + Margin)
         Next
+        NeedRedraw = True
     End Sub
     ''' <summary>
     ''' Draws each series that ShowGraph holds across Area, the oldest entry on the left, each scaled

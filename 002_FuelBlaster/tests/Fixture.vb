@@ -24,6 +24,9 @@ Friend Module Fixture
         For Each Name As String In If(KeepConfig, {"FuelData.sdf", "export.csv"}, {"FuelData.sdf", "export.csv", "config.cfg"})
             File.Delete(Path.Combine(Folder, Name))
         Next
+        ' StartUp enlarges the form's font, as at the program's one start.
+        Static DesignerFont As Font = Form.Font
+        Form.Font = DesignerFont
         isStartUp = False
         CurrentPosition = Point.Empty
         LastClickedItem = 255

@@ -34,6 +34,10 @@ Public Class JobTests
         DeleteFuelData(Newest)
         Assert.Equal(2, ItemCount)
         Assert.NotEqual(Newest, FuelList(0).ID)
+        ' Enough entries for a list taller than the view.
+        For Entry As Integer = 1 To 3
+            AddFuelData(500, 40, 64, 1.6)
+        Next
         Press("OnMouseDown", 50, 200)
         Raise(Form.pctDraw, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 50, 200, 0))
         Raise(Form.pctDraw, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 50, 150, 0))

@@ -35,4 +35,48 @@ Public Class RuleTests
         Assert.Equal(0, Pixels(BackBufferBitMap, Color.Blue, 2 * ObjectHeight))
     End Sub
 
+    <Fact>
+    Public Sub AnEntryThatAFloatCannotHoldIsRefusedAndTheFileStaysReadable()
+        Start()
+        ' The averages of an empty list give 0 / 0 for the consumption.
+        Assert.ThrowsAny(Of Exception)(Sub() Click(Form.btnImportStart))
+        isStartUp = False
+        StartUp()
+        Assert.Equal(1, ItemCount)
+    End Sub
+
+    <Fact>
+    Public Sub ANumberBoxTakesOutARejectedCharacterAtTheStart()
+        Start()
+        Form.txtFuelAmount.Text = "1."
+        Form.txtFuelAmount.Select(0, 1)
+        Form.txtFuelAmount.SelectedText = ""
+        Assert.Equal("", Form.txtFuelAmount.Text)
+    End Sub
+
+    <Fact>
+    Public Sub EveryInfoValueShowsWhole()
+        Start()
+        Currency = "CHF"
+        AddFuelData(1234.56, 99.99, 159.99, 1.6)
+        AddFuelData(1234.56, 99.99, 159.99, 1.6)
+        NeedRedraw = True
+        Tick()
+        For Each Row As Panel In {Form.pnlSums, Form.pnlAverage, Form.pnlMin, Form.pnlMax}
+            For Each Value As Label In Row.Controls
+                Assert.True(TextRenderer.MeasureText(Value.Text, Value.Font).Width <= Value.Width, Value.Text)
+            Next
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub AddAtTheAveragesShowsOnTheImportTabAtOnce()
+        Start()
+        AddFuelData(450, 36, 57.56, 1.599)
+        Tick()
+        Click(Form.btnImportStart)
+        Tick()
+        Assert.Equal("2 entries", Form.rlblCount.Text)
+    End Sub
+
 End Class
