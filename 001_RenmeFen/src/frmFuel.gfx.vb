@@ -128,11 +128,13 @@ Module mdlGraphics
     ''' each PreDraw routine must call this before drawing into Buffer.
     ''' </summary>
     Public Sub CreateOwnBackBuffer(ByVal ID As MenuLoc, ByVal Height As Integer) ' Variable InnerDrawFenster Buffer erstellen
+        If Not Buffer Is Nothing Then
+            Buffer.Dispose()
+            Buffer = Nothing
+        End If
         If Not BufferBitMap(ID) Is Nothing Then
             BufferBitMap(ID).Dispose()
-            Buffer.Dispose()
             BufferBitMap(ID) = Nothing
-            Buffer = Nothing
         End If
         BufferBitMap(ID) = New Bitmap(InnerDrawSize.Width, Math.Max(Height, InnerDrawSize.Height))
         Buffer = Graphics.FromImage(BufferBitMap(ID))
@@ -181,6 +183,7 @@ Module mdlGraphics
         IconSize.Width = MenuDrawSize.Height
 
         Dim BlackBrush As New SolidBrush(ForegroundColor)
+        Dim BackBrush As New SolidBrush(BackgroundColor)
         Dim BlackFat As New Pen(ForegroundColor, CSng(IconSize.Width / 16))
         Dim BlackThin As New Pen(ForegroundColor, CSng(IconSize.Width / 32))
 
@@ -191,10 +194,10 @@ Module mdlGraphics
             ' at 0,0 without scaling. Without the file a vector icon is drawn in ForegroundColor.
             str = AppPath & "\gfx\" & Config(10) & "\" & Config(10) & "-MenuStats" & IconSize.Height & ".jpg"
             If IO.File.Exists(str) Then
-                .DrawImage(New Bitmap(str), 0, 0)
+                Using IconImage As New Bitmap(str) : .DrawImage(IconImage, 0, 0) : End Using
             Else
                 .FillEllipse(BlackBrush, New Rectangle(CInt(IconSize.Width / 16), CInt(IconSize.Height / 16), CInt(7 * IconSize.Width / 8), CInt(7 * IconSize.Height / 8)))
-                .FillEllipse(New SolidBrush(BackgroundColor), New Rectangle(CInt(IconSize.Width / 8), CInt(IconSize.Height / 8), CInt(3 * IconSize.Width / 4), CInt(3 * IconSize.Height / 4)))
+                .FillEllipse(BackBrush, New Rectangle(CInt(IconSize.Width / 8), CInt(IconSize.Height / 8), CInt(3 * IconSize.Width / 4), CInt(3 * IconSize.Height / 4)))
                 .DrawLine(BlackFat, 0, 0, IconSize.Width, IconSize.Height)
             End If
         End With
@@ -203,7 +206,7 @@ Module mdlGraphics
         With MenuIcon
             str = AppPath & "\gfx\" & Config(10) & "\" & Config(10) & "-MenuGraphs" & IconSize.Height & ".jpg"
             If IO.File.Exists(str) Then
-                .DrawImage(New Bitmap(str), 0, 0)
+                Using IconImage As New Bitmap(str) : .DrawImage(IconImage, 0, 0) : End Using
             Else
                 .DrawLine(BlackFat, CInt(IconSize.Width / 16), CInt(IconSize.Height / 16), CInt(IconSize.Width / 16), CInt(15 * IconSize.Height / 16))
                 .DrawLine(BlackFat, CInt(IconSize.Width / 16), CInt(15 * IconSize.Height / 16), CInt(15 * IconSize.Width / 16), CInt(15 * IconSize.Height / 16))
@@ -218,7 +221,7 @@ Module mdlGraphics
         With MenuIcon
             str = AppPath & "\gfx\" & Config(10) & "\" & Config(10) & "-MenuList" & IconSize.Height & ".jpg"
             If IO.File.Exists(str) Then
-                .DrawImage(New Bitmap(str), 0, 0)
+                Using IconImage As New Bitmap(str) : .DrawImage(IconImage, 0, 0) : End Using
             Else
                 .DrawRectangle(BlackFat, CInt(IconSize.Width / 16), CInt(IconSize.Height / 16), CInt(15 * IconSize.Width / 16), CInt(15 * IconSize.Height / 16))
 
@@ -232,7 +235,7 @@ Module mdlGraphics
         With MenuIcon
             str = AppPath & "\gfx\" & Config(10) & "\" & Config(10) & "-MenuAdd" & IconSize.Height & ".jpg"
             If IO.File.Exists(str) Then
-                .DrawImage(New Bitmap(str), 0, 0)
+                Using IconImage As New Bitmap(str) : .DrawImage(IconImage, 0, 0) : End Using
             Else
                 .DrawLine(BlackFat, CInt(IconSize.Width / 16), CInt(IconSize.Height / 2), CInt(15 * IconSize.Width / 16), CInt(IconSize.Height / 2))
                 .DrawLine(BlackFat, CInt(IconSize.Width / 2), CInt(15 * IconSize.Height / 16), CInt(IconSize.Width / 2), CInt(IconSize.Height / 16))
@@ -243,7 +246,7 @@ Module mdlGraphics
         With MenuIcon
             str = AppPath & "\gfx\" & Config(10) & "\" & Config(10) & "-MenuConfig" & IconSize.Height & ".jpg"
             If IO.File.Exists(str) Then
-                .DrawImage(New Bitmap(str), 0, 0)
+                Using IconImage As New Bitmap(str) : .DrawImage(IconImage, 0, 0) : End Using
             Else
                 Dim StringToMeasure As String = "C"
                 Dim StringMeasure As SizeF = .MeasureString(StringToMeasure, frmFuel.Font)
@@ -252,6 +255,7 @@ Module mdlGraphics
                 Dim FontMeasure As New Font(frmFuel.Font.Name, CSng(Math.Min(frmFuel.Font.Size / StringMeasure.Width * IconSize.Width, frmFuel.Font.Size / StringMeasure.Height * IconSize.Height) * 0.9), FontStyle.Bold)
                 StringMeasure = .MeasureString(StringToMeasure, FontMeasure)
                 .DrawString(StringToMeasure, FontMeasure, BlackDrawingBrush, CSng(IconSize.Width / 2 - StringMeasure.Width / 2), CSng(IconSize.Height / 2 - StringMeasure.Height / 2))
+                FontMeasure.Dispose()
             End If
         End With
 
@@ -259,13 +263,14 @@ Module mdlGraphics
         With MenuIcon
             str = AppPath & "\gfx\" & Config(10) & "\" & Config(10) & "-MenuHelp" & IconSize.Height & ".jpg"
             If IO.File.Exists(str) Then
-                .DrawImage(New Bitmap(str), 0, 0)
+                Using IconImage As New Bitmap(str) : .DrawImage(IconImage, 0, 0) : End Using
             Else
                 Dim StringToMeasure As String = "?"
                 Dim StringMeasure As SizeF = .MeasureString(StringToMeasure, frmFuel.Font)
                 Dim FontMeasure As New Font(frmFuel.Font.Name, CSng(Math.Min(frmFuel.Font.Size / StringMeasure.Width * IconSize.Width, frmFuel.Font.Size / StringMeasure.Height * IconSize.Height) * 0.9), FontStyle.Bold)
                 StringMeasure = .MeasureString(StringToMeasure, FontMeasure)
                 .DrawString(StringToMeasure, FontMeasure, BlackDrawingBrush, CSng(IconSize.Width / 2 - StringMeasure.Width / 2), CSng(IconSize.Height / 2 - StringMeasure.Height / 2))
+                FontMeasure.Dispose()
             End If
         End With
 
@@ -273,12 +278,17 @@ Module mdlGraphics
         With MenuIcon
             str = AppPath & "\gfx\" & Config(10) & "\" & Config(10) & "-MenuExit" & IconSize.Height & ".jpg"
             If IO.File.Exists(str) Then
-                .DrawImage(New Bitmap(str), 0, 0)
+                Using IconImage As New Bitmap(str) : .DrawImage(IconImage, 0, 0) : End Using
             Else
                 .DrawLine(BlackFat, CInt(IconSize.Width / 16), CInt(IconSize.Height / 16), CInt(15 * IconSize.Width / 16), CInt(15 * IconSize.Height / 16))
                 .DrawLine(BlackFat, CInt(IconSize.Width / 16), CInt(15 * IconSize.Height / 16), CInt(15 * IconSize.Width / 16), CInt(IconSize.Height / 16))
             End If
         End With
+
+        BlackBrush.Dispose()
+        BackBrush.Dispose()
+        BlackFat.Dispose()
+        BlackThin.Dispose()
 
     End Sub
 
@@ -312,7 +322,9 @@ Module mdlGraphics
         BackBufferMenu.DrawImage(MenuBitMap, CurrentX, 0)
         ' Frames the selected slot at the same x spacing PreDrawMenu used; the pen is an eighth of
         ' the bar height thick.
-        BackBufferMenu.DrawRectangle(New Pen(Color.Gray, CSng(MenuDrawSize.Height / 8)), CInt(CurrentX + Math.Max(MenuDrawSize.Width / MenuItemCount, IconSize.Width) * CurrentLocation), 0, CInt(Math.Max(MenuDrawSize.Width / MenuItemCount, IconSize.Width + 1)), MenuDrawSize.Height)
+        Dim FramePen As New Pen(Color.Gray, CSng(MenuDrawSize.Height / 8))
+        BackBufferMenu.DrawRectangle(FramePen, CInt(CurrentX + Math.Max(MenuDrawSize.Width / MenuItemCount, IconSize.Width) * CurrentLocation), 0, CInt(Math.Max(MenuDrawSize.Width / MenuItemCount, IconSize.Width + 1)), MenuDrawSize.Height)
+        FramePen.Dispose()
 
     End Sub
 
@@ -464,11 +476,11 @@ Module mdlGraphics
             Buffer.DrawString(VisibleCountArray(ButtonID, 1), frmFuel.Font, GraphTextBrush, CSng(GraphDrawingSize.Width + ButtonDrawingRightSize.Width / 2 - VisibleCountSize(ButtonID).Width / 2), CSng(ButtonID * ButtonRightItemHeight + ButtonRightItemHeight / 2 - VisibleCountSize(ButtonID).Height / 2))
             ' A shown series has an outlined toggle; a hidden one has a filled toggle.
             If ShowGraph(ButtonID) = True Then
-                Buffer.DrawRectangle(BlackDrawingPen, CInt(ButtonID * ButtonBottomItemWidth + 1 * Config(9)), CInt(GraphDrawingSize.Height), CInt(ButtonBottomItemWidth - 2 * Config(9)), CInt(ButtonDrawingBottomSize.Width - 1 * Config(9)))
+                Buffer.DrawRectangle(BlackDrawingPen, CInt(ButtonID * ButtonBottomItemWidth + 1 * Config(9)), CInt(GraphDrawingSize.Height), CInt(ButtonBottomItemWidth - 2 * Config(9)), CInt(ButtonDrawingBottomSize.Height - 1 * Config(9)))
                 GraphTextBrush = BlackDrawingBrush
             Else
 
-                Buffer.FillRectangle(BlackDrawingBrush, CInt(ButtonID * ButtonBottomItemWidth + 1 * Config(9)), CInt(GraphDrawingSize.Height), CInt(ButtonBottomItemWidth - 2 * Config(9)), CInt(ButtonDrawingBottomSize.Width - 1 * Config(9)))
+                Buffer.FillRectangle(BlackDrawingBrush, CInt(ButtonID * ButtonBottomItemWidth + 1 * Config(9)), CInt(GraphDrawingSize.Height), CInt(ButtonBottomItemWidth - 2 * Config(9)), CInt(ButtonDrawingBottomSize.Height - 1 * Config(9)))
                 GraphTextBrush = WhiteDrawingBrush
             End If
 
@@ -503,24 +515,24 @@ Module mdlGraphics
                     Buffer.DrawLine(GraphDrawPen(0), CInt(deltaX * ItemWidth.Width + 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX).KiloMeters * HeightPerKiloMeter - 12 * Config(9)), CInt((deltaX - 1) * ItemWidth.Width + 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX - 1).KiloMeters * HeightPerKiloMeter - 12 * Config(9)))
                     ' The series have different scales, so an average line is drawn only when this
                     ' series is the only one shown.
-                    If ((ShowGraph(1) = False And ShowGraph(2) = False) And (ShowGraph(3) = False And ShowGraph(4) = False)) Then Buffer.DrawLine(GraphDrawPen(0), 12, CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.KiloMeters * HeightPerKiloMeter - 12 * Config(9)), CInt(GraphDrawingSize.Width - 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.KiloMeters * HeightPerKiloMeter - 12 * Config(9)))
+                    If ((ShowGraph(1) = False And ShowGraph(2) = False) And (ShowGraph(3) = False And ShowGraph(4) = False)) Then Buffer.DrawLine(GraphDrawPen(0), CInt(12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.KiloMeters * HeightPerKiloMeter - 12 * Config(9)), CInt(GraphDrawingSize.Width - 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.KiloMeters * HeightPerKiloMeter - 12 * Config(9)))
                 End If
                 If ShowGraph(1) = True Then
                     HeightPerKiloMeter = ItemWidth.Height / Math.Max(0.01, Stats.MinMax.Max.FuelAmount)
                     Buffer.DrawLine(GraphDrawPen(1), CInt(deltaX * ItemWidth.Width + 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX).FuelAmount * HeightPerKiloMeter - 12 * Config(9)), CInt((deltaX - 1) * ItemWidth.Width + 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX - 1).FuelAmount * HeightPerKiloMeter - 12 * Config(9)))
-                    If ((ShowGraph(0) = False And ShowGraph(2) = False) And (ShowGraph(3) = False And ShowGraph(4) = False)) Then Buffer.DrawLine(GraphDrawPen(1), 12, CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.FuelAmount * HeightPerKiloMeter - 12 * Config(9)), CInt(GraphDrawingSize.Width - 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.FuelAmount * HeightPerKiloMeter - 12 * Config(9)))
+                    If ((ShowGraph(0) = False And ShowGraph(2) = False) And (ShowGraph(3) = False And ShowGraph(4) = False)) Then Buffer.DrawLine(GraphDrawPen(1), CInt(12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.FuelAmount * HeightPerKiloMeter - 12 * Config(9)), CInt(GraphDrawingSize.Width - 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.FuelAmount * HeightPerKiloMeter - 12 * Config(9)))
                 End If
 
                 If ShowGraph(2) = True Then
                     ' The price series uses a floor of 0.001 rather than 0.01.
                     HeightPerKiloMeter = ItemWidth.Height / Math.Max(0.001, Stats.MinMax.Max.PricePerLiter)
                     Buffer.DrawLine(GraphDrawPen(2), CInt(deltaX * ItemWidth.Width + 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX).PricePerLiter * HeightPerKiloMeter - 12 * Config(9)), CInt((deltaX - 1) * ItemWidth.Width + 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX - 1).PricePerLiter * HeightPerKiloMeter - 12 * Config(9)))
-                    If ((ShowGraph(1) = False And ShowGraph(0) = False) And (ShowGraph(3) = False And ShowGraph(4) = False)) Then Buffer.DrawLine(GraphDrawPen(2), 12, CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.PricePerLiter * HeightPerKiloMeter - 12 * Config(9)), CInt(GraphDrawingSize.Width - 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.PricePerLiter * HeightPerKiloMeter - 12 * Config(9)))
+                    If ((ShowGraph(1) = False And ShowGraph(0) = False) And (ShowGraph(3) = False And ShowGraph(4) = False)) Then Buffer.DrawLine(GraphDrawPen(2), CInt(12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.PricePerLiter * HeightPerKiloMeter - 12 * Config(9)), CInt(GraphDrawingSize.Width - 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.PricePerLiter * HeightPerKiloMeter - 12 * Config(9)))
                 End If
                 If ShowGraph(3) = True Then
                     HeightPerKiloMeter = ItemWidth.Height / Math.Max(0.01, Stats.MinMax.Max.TimeDiff)
                     Buffer.DrawLine(GraphDrawPen(3), CInt(deltaX * ItemWidth.Width + 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX).TimeDiff * HeightPerKiloMeter - 12 * Config(9)), CInt((deltaX - 1) * ItemWidth.Width + 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX - 1).TimeDiff * HeightPerKiloMeter - 12 * Config(9)))
-                    If ((ShowGraph(1) = False And ShowGraph(2) = False) And (ShowGraph(0) = False And ShowGraph(4) = False)) Then Buffer.DrawLine(GraphDrawPen(3), 12, CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.TimeDiff * HeightPerKiloMeter - 12 * Config(9)), CInt(GraphDrawingSize.Width - 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.TimeDiff * HeightPerKiloMeter - 12 * Config(9)))
+                    If ((ShowGraph(1) = False And ShowGraph(2) = False) And (ShowGraph(0) = False And ShowGraph(4) = False)) Then Buffer.DrawLine(GraphDrawPen(3), CInt(12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.TimeDiff * HeightPerKiloMeter - 12 * Config(9)), CInt(GraphDrawingSize.Width - 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.TimeDiff * HeightPerKiloMeter - 12 * Config(9)))
                 End If
                 If ShowGraph(4) = True Then
                     ' Config(5) selects which consumption figure is plotted; both the line and the
@@ -539,7 +551,7 @@ Module mdlGraphics
                     End If
                     HeightPerKiloMeter = ItemWidth.Height / Math.Max(0.01, RightPos)
                     Buffer.DrawLine(GraphDrawPen(4), CInt(deltaX * ItemWidth.Width + 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - OldPosition(1) * HeightPerKiloMeter - 12 * Config(9)), CInt((deltaX - 1) * ItemWidth.Width + 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - OldPosition(0) * HeightPerKiloMeter - 12 * Config(9)))
-                    If ((ShowGraph(1) = False And ShowGraph(2) = False) And (ShowGraph(3) = False And ShowGraph(0) = False)) Then Buffer.DrawLine(GraphDrawPen(4), 12, CInt((deltaY + 1) * GraphDrawingSize.Height - AverageValue * HeightPerKiloMeter - 12 * Config(9)), CInt(GraphDrawingSize.Width - 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - AverageValue * HeightPerKiloMeter - 12 * Config(9)))
+                    If ((ShowGraph(1) = False And ShowGraph(2) = False) And (ShowGraph(3) = False And ShowGraph(0) = False)) Then Buffer.DrawLine(GraphDrawPen(4), CInt(12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - AverageValue * HeightPerKiloMeter - 12 * Config(9)), CInt(GraphDrawingSize.Width - 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - AverageValue * HeightPerKiloMeter - 12 * Config(9)))
                 End If
             Next deltaX
         End If
@@ -715,8 +727,9 @@ Module mdlGraphics
         ' The red dot is drawn only while tmrDirectX is stopped. Buffer is taken again for the
         ' About bitmap because it may point at another page's bitmap.
         If tmrDirectX.Enabled = False Then
+            Buffer.Dispose()
             Buffer = Graphics.FromImage(BufferBitMap(MenuLoc.About))
-            Buffer.FillEllipse(New SolidBrush(Color.Red), CInt(InnerDrawSize.Width - (Config(9) * 2 + (Config(9) * 16))), CInt(Config(9) * 2), CInt(Config(9) * 16), CInt(Config(9) * 16))
+            Buffer.FillEllipse(Brushes.Red, CInt(InnerDrawSize.Width - (Config(9) * 2 + (Config(9) * 16))), CInt(Config(9) * 2), CInt(Config(9) * 16), CInt(Config(9) * 16))
         End If
     End Sub
 
@@ -735,7 +748,7 @@ Module mdlGraphics
         ' 100.
         If ObjectHeight(CurrentLocation) * (ItemMax(CurrentLocation) + 1) > InnerDrawSize.Height Then
             'Size of the Bar
-            BackBufferDraw.FillRectangle(New SolidBrush(Color.Gray), CInt(frmFuel.pctDraw.Width - (4 * Config(9))), CInt(0 - CurrentPosition(CurrentLocation).Y / (ObjectHeight(CurrentLocation) * (ItemMax(CurrentLocation) + 1)) * InnerDrawSize.Height), CInt(4 * Config(9)), CInt(InnerDrawSize.Height * InnerDrawSize.Height / (ObjectHeight(CurrentLocation) * (ItemMax(CurrentLocation) + 1))))
+            BackBufferDraw.FillRectangle(Brushes.Gray, CInt(frmFuel.pctDraw.Width - (4 * Config(9))), CInt(0 - CurrentPosition(CurrentLocation).Y / (ObjectHeight(CurrentLocation) * (ItemMax(CurrentLocation) + 1)) * InnerDrawSize.Height), CInt(4 * Config(9)), CInt(InnerDrawSize.Height * InnerDrawSize.Height / (ObjectHeight(CurrentLocation) * (ItemMax(CurrentLocation) + 1))))
         End If
         BackBufferDraw.DrawLine(BlackDrawingPen, 0, InnerDrawSize.Height, frmFuel.pctDraw.Width, InnerDrawSize.Height)
         ' The menu goes one pixel below the separator line at InnerDrawSize.Height.

@@ -27,6 +27,8 @@ Module mdlAboutDraw
         PosInput = InStr(CurrentAboutPosition, AboutText, "&")
         PosIgnore = InStr(CurrentAboutPosition, AboutText, "$")
         PosSave = InStr(CurrentAboutPosition, AboutText, "~")
+        ' After the last line break the end of the text stands in for it.
+        If PosN = 0 Then PosN = Len(AboutText) + 1
 
         ' Work to do
         Dim DrawTextTemp As String = ""
@@ -95,6 +97,7 @@ Module mdlAboutDraw
         Buffer.Clear(Color.Black)
         ' The text is inset by twice Config(9), matching the margin subtracted for MaxLines.
         Buffer.DrawString(DrawText, fntFont, drawBrush, CSng(2 * Config(9)), CSng(2 * Config(9)))
+        fntFont.Dispose()
         NeedRedraw = True
     End Sub
 

@@ -46,6 +46,8 @@ Module mdlSQL
         NewStats.All.FuelAmount = CDbl(mySqlReader("fuelamount"))
         NewStats.All.PriceAmount = CDbl(mySqlReader("priceamount"))
 
+        mySqlReader.Close()
+
         SQLText = "UPDATE Stats SET " & _
                   "kilometers = @kilometers, " & _
                   "fuelamount = @fuelamount, " & _
@@ -108,6 +110,8 @@ Module mdlSQL
         NewStats.All.KiloMeters -= mySqlReader("kilometers")
         NewStats.All.FuelAmount -= mySqlReader("fuelamount")
         NewStats.All.PriceAmount -= mySqlReader("priceamount")
+
+        mySqlReader.Close()
 
         SQLText = "UPDATE Stats SET " & _
                   "kilometers = @kilometers, " & _
@@ -211,8 +215,11 @@ Module mdlSQL
         Dim SQLCommand As Data.SqlServerCe.SqlCeCommand
         Dim SQLText As String
         Dim TimePrint As String
+        ' The entry as the list holds it before this edit: its refuel time and the distance state
+        ' it was added to.
+        Dim Edited As FuelData = Array.Find(FuelList, Function(Entry) Entry.ID = ID)
 
-        TimePrint = Format(Date.Now, "yyyy-MM-dd HH:mm")
+        TimePrint = Edited.TimePrint
 
         sqlConn = Nothing
         sqlConn = New Data.SqlServerCe.SqlCeConnection("Data Source=" & DataPath)
@@ -228,9 +235,11 @@ Module mdlSQL
 
         sqlConn.Open()
 
-        ' Unlike AddFuelData, the reading is not multiplied by TripFix here.
+        ' As in AddFuelData, the reading is scaled by TripFix. The trip is taken from the state
+        ' before this entry, which leaves out the entry's own old distance and every later one.
         If Config(0) = "total" Then
-            KiloMeters -= Stats.All.DistanceState
+            KiloMeters *= TripFix
+            KiloMeters -= Edited.DistanceState - Edited.KiloMeters
         End If
 
         SQLCommand = New Data.SqlServerCe.SqlCeCommand(SQLText, sqlConn)
@@ -239,7 +248,7 @@ Module mdlSQL
         SQLCommand.Parameters.AddWithValue("@priceamount", PriceAmount)
         SQLCommand.Parameters.AddWithValue("@priceperliter", PricePerLiter)
         SQLCommand.Parameters.AddWithValue("@consumptionper100", Math.Round(FuelAmount / KiloMeters * 100, 2))
-        ' The timestamp is replaced with the current time, so an edited entry sorts as the newest.
+        ' The entry keeps its refuel time, so it keeps its place in the list.
         SQLCommand.Parameters.AddWithValue("@timeprint", TimePrint)
         SQLCommand.Parameters.AddWithValue("@id", ID)
         SQLCommand.ExecuteNonQuery()
@@ -331,6 +340,8 @@ Module mdlSQL
 
         Loop
 
+        mySqlReader.Close()
+
         ' The walk starts from the configured base distance. It runs from the oldest entry (end of
         ' the newest-first list) to the newest, so each entry gets the cumulative distance after
         ' it. For example, base 10000 with trips 400 and 500 gives 10400 and 10900. The final
@@ -406,6 +417,7 @@ Module mdlSQL
         Stats.All.KiloMeters = CDbl(mySqlReader("kilometers"))
         Stats.All.FuelAmount = CDbl(mySqlReader("fuelamount"))
         Stats.All.PriceAmount = CDbl(mySqlReader("priceamount"))
+        mySqlReader.Close()
         ' On an empty table ExecuteScalar returns nothing and the parse throws, which leaves a
         ' time length of 0.
         Try

@@ -1,6 +1,6 @@
 Module mdlScrolling
     Public tempPosTime(1) As Integer
-    Public tempLastSpeedTime As Single
+    Public tempLastSpeedTime As Integer
     Public Speed As Integer
     Public CurrentPosition(6) As Point
     Public SelectedItem As Integer = -1
@@ -16,8 +16,9 @@ ON_Pos:
             Speed = 0
         ElseIf tempPosTime(0) < tempPosTime(1) Then
             ' Runs when TickCount has wrapped past Int32.MaxValue since the previous call; both
-            ' ticks are rebased, then the shared speed formula is reused.
-            tempPosTime(0) = Int32.MinValue + (Int32.MaxValue - tempPosTime(1)) + tempPosTime(0)
+            ' ticks are rebased so that their difference is the real elapsed time (the wrapped
+            ' difference, kept under 2^31 so that it fits), then the shared speed formula is reused.
+            tempPosTime(0) = CInt(Int32.MinValue + ((CLng(tempPosTime(0)) - tempPosTime(1)) And Int32.MaxValue))
             tempPosTime(1) = Int32.MinValue
             GoTo ON_Pos
         End If
@@ -41,8 +42,9 @@ ON_Pos:
                 Else
                     Speed -= Speed / 3
                 End If
-                ' A fixed 5 comes off after the proportional cut, so 1000 becomes 895.
-                Speed -= Math.Sign(Speed) * 5
+                ' A fixed 5 comes off after the proportional cut, so 1000 becomes 895. It takes a
+                ' smaller speed to 0, not past it.
+                Speed -= Math.Sign(Speed) * Math.Min(5, Math.Abs(Speed))
                 If CurrentPosition(CurrentLocation).Y > 0 Then
                     Speed = 0
                     CurrentPosition(CurrentLocation).Y = 0

@@ -73,4 +73,15 @@ Friend Module Fixture
             AddFuelData(400 + I, 30 + I, 50 + I, 1.5)
         Next
     End Sub
+
+    ''' <summary>Gives entry ID an earlier refuel time, straight in the data file.</summary>
+    Friend Sub SetTimePrint(ByVal ID As Integer, ByVal TimePrint As String)
+        Dim Connection As New System.Data.SqlServerCe.SqlCeConnection("Data Source=" & DataPath)
+        Connection.Open()
+        Dim Command As New System.Data.SqlServerCe.SqlCeCommand("UPDATE FuelData SET timeprint = @timeprint WHERE id = @id", Connection)
+        Command.Parameters.AddWithValue("@timeprint", TimePrint)
+        Command.Parameters.AddWithValue("@id", ID)
+        Command.ExecuteNonQuery()
+        Connection.Close()
+    End Sub
 End Module

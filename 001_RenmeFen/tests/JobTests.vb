@@ -159,6 +159,13 @@ Public Class JobTests
         KeepMoving()
         Assert.Equal(InnerDrawSize.Height - (ItemMax(MenuLoc.Config) + 1) * ObjectHeight(MenuLoc.Config), CurrentPosition(MenuLoc.Config).Y)
         Assert.Equal(0, Speed)
+        ' A slow glide comes to rest instead of swinging about zero.
+        Speed = 4
+        For Tick As Integer = 1 To 3
+            tempLastSpeedTime = Environment.TickCount - 30
+            KeepMoving()
+        Next
+        Assert.Equal(0, Speed)
     End Sub
 
 End Class

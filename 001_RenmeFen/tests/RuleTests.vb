@@ -61,6 +61,16 @@ Public Class RuleTests
         AddFuelData(104.5, 36, 57.56, 1.599)
         Assert.Equal(450, FuelList(0).KiloMeters)
         Assert.Equal(10450, Stats.All.DistanceState)
+        ' An edit takes the trip from the state before the entry, and the entry keeps its time.
+        Dim Older As Integer = FuelList(0).ID
+        AddFuelData(109.5, 40, 64, 1.6)
+        SetTimePrint(Older, "2026-01-01 08:00")
+        SelectFuelData()
+        EditFuelData(104.8, 36, 57.56, 1.599, Older)
+        Assert.Equal(Older, FuelList(1).ID)
+        Assert.Equal("2026-01-01 08:00", FuelList(1).TimePrint)
+        Assert.Equal(480, FuelList(1).KiloMeters)
+        Assert.Equal(10980, Stats.All.DistanceState)
     End Sub
 
     <Fact>

@@ -98,7 +98,7 @@ Module mdlGraphics
         BackBufferDraw.DrawImage(BackBufferBitMap, 0, mdlScrolling.CurrentPosition.Y)
 
         'DrawScrollBar
-        BackBufferDraw.FillRectangle(New SolidBrush(Color.Gray), frmFuel.pctDraw.Width - 4, CInt(-mdlScrolling.CurrentPosition.Y / (ObjectHeight * (mdlStructVars.ItemCount + 1)) * (frmFuel.pctDraw.Height)), 4, CInt((frmFuel.pctDraw.Height * frmFuel.pctDraw.Height) / (ObjectHeight * (mdlStructVars.ItemCount + 1))))
+        BackBufferDraw.FillRectangle(Brushes.Gray, frmFuel.pctDraw.Width - 4, CInt(-mdlScrolling.CurrentPosition.Y / (ObjectHeight * (mdlStructVars.ItemCount + 1)) * (frmFuel.pctDraw.Height)), 4, CInt((frmFuel.pctDraw.Height * frmFuel.pctDraw.Height) / (ObjectHeight * (mdlStructVars.ItemCount + 1))))
 
         frmFuel.pctDraw.Image = BackBufferDrawBitMap
 

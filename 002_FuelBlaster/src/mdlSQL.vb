@@ -36,6 +36,7 @@ Module mdlSQL
         SFuelStats.All.KiloMeters = CDbl(Reader("kilometers"))
         SFuelStats.All.FuelAmount = CDbl(Reader("fuelamount"))
         SFuelStats.All.PriceAmount = CDbl(Reader("priceamount"))
+        Reader.Close()
 
         'Hinzufügen
         Query = "UPDATE Stats SET kilometers = @kilometers, fuelamount = @fuelamount, priceamount = @priceamount"
@@ -81,6 +82,7 @@ Module mdlSQL
         SFuelStats.All.KiloMeters -= Reader("kilometers")
         SFuelStats.All.FuelAmount -= Reader("fuelamount")
         SFuelStats.All.PriceAmount -= Reader("priceamount")
+        Reader.Close()
 
         'Hinzufügen
         Query = "UPDATE Stats SET kilometers = @kilometers, fuelamount = @fuelamount, priceamount = @priceamount"
@@ -143,9 +145,8 @@ Module mdlSQL
         Dim sqlConnection1 As SqlCeConnection
         Dim Command As SqlCeCommand
         Dim Query As String
-        ' The timestamp is reset to now, so an edited entry moves to the top of the newest-first
-        ' list.
-        Dim NowTime As String = Format(Date.Now, "yyyy-MM-dd HH:mm")
+        ' The entry keeps the refuel time the list holds for it, so it keeps its place.
+        Dim NowTime As String = Array.Find(FuelList, Function(Entry) Entry.ID = ID).TimePrint
 
         sqlConnection1 = Nothing
         sqlConnection1 = New SqlCeConnection("Data Source=" & DataPath)
@@ -215,6 +216,7 @@ Module mdlSQL
 
         Loop
 
+        Reader.Close()
         sqlConnection1.Close()
         ' ItemCount is the row count plus one: 3 rows give 4, and an empty table gives 1.
         ItemCount = MyCount + 1
@@ -248,6 +250,7 @@ Module mdlSQL
         Stats.All.FuelAmount = Math.Round(Stats.All.FuelAmount, 2)
         Stats.All.PriceAmount = CDbl(Reader("priceamount"))
         Stats.All.PriceAmount = Math.Round(Stats.All.PriceAmount, 2)
+        Reader.Close()
 
         'Date aufzeichnung
         Try

@@ -2,7 +2,7 @@ Module mdlScrolling
     Public CurrentPosition As Point
     Public SelectedItem As Integer = -1
     Public Speed As Integer
-    Public tempLastSpeedTime As Single
+    Public tempLastSpeedTime As Integer
     Public tempPosTime(1) As Integer
     ''' <summary>
     ''' Speed is pixels per second between the last two samples, times 2.1. For example, 30 px in 20
@@ -16,7 +16,9 @@ Module mdlScrolling
         ElseIf tempPosTime(0) = tempPosTime(1) Then
             Speed = 0
         ElseIf tempPosTime(0) < tempPosTime(1) Then
-            tempPosTime(0) = Int32.MinValue + (Int32.MaxValue - tempPosTime(1)) + tempPosTime(0)
+            ' TickCount wrapped past Int32.MaxValue: both ticks are rebased so that their
+            ' difference is the real elapsed time (the wrapped difference, kept under 2^31).
+            tempPosTime(0) = CInt(Int32.MinValue + ((CLng(tempPosTime(0)) - tempPosTime(1)) And Int32.MaxValue))
             tempPosTime(1) = Int32.MinValue
             Speed = (NewMousePosition - OldMousePosition) / ((tempPosTime(0) - tempPosTime(1))) * 1000 * 2.1
         End If
@@ -27,7 +29,8 @@ Module mdlScrolling
         If Not Speed = 0 Then
             If Environment.TickCount > tempLastSpeedTime Then
                 ' The list moves by Speed times the elapsed milliseconds over 1000, then slows by
-                ' a banded fraction plus a fixed 5. For example, 1000 becomes 900, then 895.
+                ' a banded fraction plus a fixed 5. For example, 1000 becomes 900, then 895. A
+                ' speed under 5 goes to 0, not past it.
                 CurrentPosition.Y += (Speed / 1000) * (Environment.TickCount - tempLastSpeedTime)
                 If Math.Abs(Speed) > 500 Then
                     Speed -= Speed / 10
@@ -40,7 +43,7 @@ Module mdlScrolling
                 Else
                     Speed -= Speed / 3
                 End If
-                Speed -= Math.Sign(Speed) * 5
+                Speed -= Math.Sign(Speed) * Math.Min(5, Math.Abs(Speed))
                 ' Y is clamped between 0 and the view height minus the list height, and hitting
                 ' either end stops the momentum. For example, 30 items at 10 px in a 200 px view
                 ' give a lowest Y of -110.

@@ -43,6 +43,13 @@ Public Class JobTests
         Raise(Form.pctDraw, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 50, 150, 0))
         Press("OnMouseUp", 50, 150)
         Assert.Equal(-50, CurrentPosition.Y)
+        ' A slow glide comes to rest instead of swinging about zero.
+        Speed = 4
+        For Tick As Integer = 1 To 3
+            tempLastSpeedTime = Environment.TickCount - 30
+            KeepMoving()
+        Next
+        Assert.Equal(0, Speed)
     End Sub
 
     <Fact>

@@ -4,12 +4,18 @@ Imports Xunit
 Public Class RuleTests
 
     <Fact>
-    Public Sub StatsTotalsFollowAddAndDelete()
+    Public Sub StatsTotalsFollowAddEditAndDelete()
         Start()
         AddFuelData(450, 36, 57.56, 1.599)
         AddFuelData(550, 44, 70.36, 1.6)
         Assert.Equal(127.92, Stats.All.PriceAmount)
         Assert.Equal(1.599, Stats.Average.PricePerLiter)
+        ' An edited entry keeps its refuel time and its place.
+        SetTimePrint(FuelList(1).ID, "2026-01-01 08:00")
+        SelectFuelData()
+        EditFuelData(500, 40, 64, 1.6, FuelList(1).ID)
+        Assert.Equal("2026-01-01 08:00", FuelList(1).TimePrint)
+        Assert.Equal(500, FuelList(1).KiloMeters)
         Dim Kept As FuelData = FuelList(1)
         DeleteFuelData(FuelList(0).ID)
         Assert.Equal(Kept.KiloMeters, Stats.All.KiloMeters)
