@@ -110,12 +110,12 @@ Public Class frmFuel
         '******Check if checkbox was selected, which one, click or double click, delete or not******
 
         Dim TempDoubleClickTime As Long = DateTime.Now.Ticks - LastClickedTime
-        ' DateTime ticks are 100 ns, so 10000 ticks are 1 ms and Config(11) is the window in
+        ' DateTime ticks are 100 ns, so 10000 ticks are 1 ms and TapTime is the window in
         ' milliseconds, e.g. 500 gives 5,000,000 ticks.
-        Dim DoubleClickMax As Long = 10000 * Config(11)
+        Dim DoubleClickMax As Long = 10000 * Config(MyConfig.TapTime)
 
-        'If mouse hasn't moved more than 10 pixels (Config(9))between down and up, and the same item was clicked, a double click or add command is issued
-        If Math.Abs(tempStartPosition.X - e.X) <= 10 * Config(9) And Math.Abs(tempStartPosition.Y - e.Y) <= 10 * Config(9) And SelectedItem <= ItemMax(CurrentLocation) And SelectedItem >= 0 And e.Y < InnerDrawSize.Height Then
+        'If mouse hasn't moved more than 10 pixels (times the scale) between down and up, and the same item was clicked, a double click or add command is issued
+        If Math.Abs(tempStartPosition.X - e.X) <= 10 * Config(MyConfig.ScreenMultiplicator) And Math.Abs(tempStartPosition.Y - e.Y) <= 10 * Config(MyConfig.ScreenMultiplicator) And SelectedItem <= ItemMax(CurrentLocation) And SelectedItem >= 0 And e.Y < InnerDrawSize.Height Then
             ' The first tap only remembers the item; the action runs on the second tap of the same
             ' item within the time window.
             If SelectedItem = LastClickedItem And TempDoubleClickTime <= DoubleClickMax Then
@@ -150,7 +150,7 @@ Public Class frmFuel
                             ' In "total" mode the entered odometer, scaled by TripFix, must exceed
                             ' the last stored state. GlueNumberAdd also clears digits outside the
                             ' span here.
-                            If Config(0) = "total" And (GlueNumberAdd(0) * TripFix) <= Stats.All.DistanceState Then
+                            If Config(MyConfig.DistanceAddType) = "total" And (GlueNumberAdd(0) * TripFix) <= Stats.All.DistanceState Then
                                 MsgBox("It is not allowed to enter a smaller or equal odometer value than in the previous fill (Only in ""Total""-mode)", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "Error")
                             Else
                                 If MsgBox("Do you really want to create a new dataset?", MsgBoxStyle.YesNo, "Create new dataset") = MsgBoxResult.Yes Then
@@ -158,7 +158,7 @@ Public Class frmFuel
                                     ' 1.599 gives 63.96; price keeps 3 decimals.
                                     AddFuelData(Math.Round(GlueNumberAdd(0), 2), Math.Round(GlueNumberAdd(1), 2), Math.Round(GlueNumberAdd(1) * GlueNumberAdd(2), 2), Math.Round(GlueNumberAdd(2), 3))
                                     ChangeLocation(MenuLoc.All)
-                                    CurrentPosition(2).Y = 0
+                                    CurrentPosition(MenuLoc.All).Y = 0
                                     NeedRedraw = True
                                 End If
                             End If
@@ -242,14 +242,14 @@ Public Class frmFuel
                 ' There are 8 columns of ArrowCountPerLine pixels after the left margin: 0-6 are
                 ' digits and 7 is the input field. Max(0, ...) keeps a left-edge tap from going
                 ' negative in a Byte.
-                Dim MouseOffset As Byte = Math.Max(0, Int((e.X - BlackDrawingPen.Width * 2 * Config(9)) / ArrowCountPerLine))
+                Dim MouseOffset As Byte = Math.Max(0, Int((e.X - BlackDrawingPen.Width * 2 * Config(MyConfig.ScreenMultiplicator)) / ArrowCountPerLine))
 
-                If e.Y - CurrentPosition(MenuLoc.Add).Y < ObjectHeight(MenuLoc.Add) * 3 And e.X < (BlackDrawingPen.Width * 2 * Config(9) + 7 * ArrowCountPerLine) Then
+                If e.Y - CurrentPosition(MenuLoc.Add).Y < ObjectHeight(MenuLoc.Add) * 3 And e.X < (BlackDrawingPen.Width * 2 * Config(MyConfig.ScreenMultiplicator) + 7 * ArrowCountPerLine) Then
                     For tempI As Integer = 0 To 2
                         ' Each row starts with a FontLineHeight label band that takes no digit
                         ' taps.
                         If e.Y - CurrentPosition(MenuLoc.Add).Y < (tempI + 1) * ObjectHeight(MenuLoc.Add) And e.Y - CurrentPosition(MenuLoc.Add).Y > tempI * ObjectHeight(MenuLoc.Add) + FontLineHeight Then
-                            MouseOffset = Math.Max(0, Int((e.X - BlackDrawingPen.Width * 2 * Config(9)) / ArrowCountPerLine))
+                            MouseOffset = Math.Max(0, Int((e.X - BlackDrawingPen.Width * 2 * Config(MyConfig.ScreenMultiplicator)) / ArrowCountPerLine))
                             ' The split is the middle of the digit area, e.g. height 60 and label
                             ' 20 make row 1's digits span 80-120 with 100 separating add from
                             ' remove.
@@ -266,7 +266,7 @@ Public Class frmFuel
                         End If
                     Next
 
-                ElseIf MouseOffset = 7 And SelectedItem <= 2 And e.X >= BlackDrawingPen.Width * 2 * Config(9) + 7 * ArrowCountPerLine Then
+                ElseIf MouseOffset = 7 And SelectedItem <= 2 And e.X >= BlackDrawingPen.Width * 2 * Config(MyConfig.ScreenMultiplicator) + 7 * ArrowCountPerLine Then
                     'Fill in auto values
                     Dim TempFill As Single
                     For tempI As Integer = 0 To 2
@@ -277,13 +277,13 @@ Public Class frmFuel
                                 If tempI = 0 Then
                                     ' Distance is shown in display units and stored divided by
                                     ' TripFix.
-                                    TempFill = InputBox("Please enter the distance in " & Config(3), "Number Input", GlueNumber(tempI) * TripFix)
+                                    TempFill = InputBox("Please enter the distance in " & Config(MyConfig.MetricsUnit), "Number Input", GlueNumber(tempI) * TripFix)
                                     SplitAddNumber(tempI, TempFill / TripFix)
                                 ElseIf tempI = 1 Then
-                                    TempFill = InputBox("Please enter amount you refilled in " & Config(4), "Number Input", GlueNumber(tempI))
+                                    TempFill = InputBox("Please enter amount you refilled in " & Config(MyConfig.FuelAmountUnit), "Number Input", GlueNumber(tempI))
                                     SplitAddNumber(tempI, TempFill)
                                 Else
-                                    TempFill = InputBox("Please enter price p. " & Config(2), "Number Input", GlueNumber(tempI))
+                                    TempFill = InputBox("Please enter price p. " & Config(MyConfig.CurrencyUnit), "Number Input", GlueNumber(tempI))
                                     SplitAddNumber(tempI, TempFill)
                                 End If
                             Catch
@@ -296,10 +296,10 @@ Public Class frmFuel
                 End If
             ElseIf CurrentLocation = MenuLoc.Config Then
                 If SelectedItem < ItemMax(MenuLoc.Config) - 1 Then
-                    If e.X < 48 * Config(9) Then
+                    If e.X < 48 * Config(MyConfig.ScreenMultiplicator) Then
                         'Left Arrow
                         AddRemoveConfig(-1, SelectedItem)
-                    ElseIf e.X > InnerDrawSize.Width - 48 * Config(9) Then
+                    ElseIf e.X > InnerDrawSize.Width - 48 * Config(MyConfig.ScreenMultiplicator) Then
                         'Right Arrow
                         AddRemoveConfig(1, SelectedItem)
                     End If
@@ -332,7 +332,7 @@ Public Class frmFuel
                         ShowGraph(ButtonLBICount) = Not ShowGraph(ButtonLBICount)
                     ElseIf Selector = "y" Then
                         ' The tapped row of VisibleCountArray sets how many items the graph shows.
-                        MaxGraphItems = VisibleCountArray(ButtonLRICount, 0)
+                        MaxGraphItems = VisibleCountArray(ButtonLRICount, ConfigType.Value)
                     End If
                     PreDrawGraphs()
                     NeedRedraw = True
@@ -473,7 +473,7 @@ Public Class frmFuel
         ElseIf NewLocation = MenuLoc.Add Then
             ' Add is prefilled with the average trip, or in "total" mode with the expected
             ' odometer: average plus last state, divided by TripFix.
-            If Config(0) <> "total" Then
+            If Config(MyConfig.DistanceAddType) <> "total" Then
                 SplitAddNumber(0, Stats.Average.KiloMeters)
             Else
                 SplitAddNumber(0, (Stats.Average.KiloMeters + Stats.All.DistanceState) / TripFix)

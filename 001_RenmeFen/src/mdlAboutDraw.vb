@@ -34,9 +34,9 @@ Module mdlAboutDraw
         Dim DrawTextTemp As String = ""
         Dim ReturnCheck As Integer
         fntFont = New Font("Courier New", frmFuel.Font.Size + 1, FontStyle.Bold)
-        ' Lines that fit inside the margins, minus one. Example: height 200, Config(9) 1 and line
+        ' Lines that fit inside the margins, minus one. Example: height 200, scale 1 and line
         ' height 14 give Floor(198 / 14) - 1 = 13.
-        MaxLines = Math.Floor((InnerDrawSize.Height - Config(9) * 2) / BackBuffer.MeasureString(" ", fntFont).Height) - 1
+        MaxLines = Math.Floor((InnerDrawSize.Height - Config(MyConfig.ScreenMultiplicator) * 2) / BackBuffer.MeasureString(" ", fntFont).Height) - 1
         CurrentRange(1) = CurrentAboutPosition
 
         ' Plain typing: no marker before the next line break and no pause due at the next
@@ -95,8 +95,8 @@ Module mdlAboutDraw
 
         CreateOwnBackBuffer(MenuLoc.About, InnerDrawSize.Height)
         Buffer.Clear(Color.Black)
-        ' The text is inset by twice Config(9), matching the margin subtracted for MaxLines.
-        Buffer.DrawString(DrawText, fntFont, drawBrush, CSng(2 * Config(9)), CSng(2 * Config(9)))
+        ' The text is inset by twice the scale, matching the margin subtracted for MaxLines.
+        Buffer.DrawString(DrawText, fntFont, drawBrush, CSng(2 * Config(MyConfig.ScreenMultiplicator)), CSng(2 * Config(MyConfig.ScreenMultiplicator)))
         fntFont.Dispose()
         NeedRedraw = True
     End Sub

@@ -50,9 +50,8 @@ Module mdlConfig
         ConfigMax(config_index) = 2
 
         config_index = MyConfig.CurrencyUnit
-        ' The name uses index 2 directly, so CurrencyUnit must stay 2. LoadConfig also writes the
-        ' currency symbol to Config(2).
-        ConfigName(2) = "Currency"
+        ' LoadConfig also writes the currency symbol to this setting.
+        ConfigName(config_index) = "Currency"
         ConfigShow(config_index, 0, 0) = "€"
         ConfigShow(config_index, 0, 1) = "Euro(€)"
         ConfigShow(config_index, 1, 0) = "£"
@@ -170,22 +169,22 @@ Module mdlConfig
             Next
 
             ' Set real values for first start
-            Config(1) = Math.Round(Int(Val(InputBox("Please enter your odometer state for first use!", "Odometer", 0))), 0)
-            Config(2) = Globalization.NumberFormatInfo.CurrentInfo.CurrencySymbol
+            Config(MyConfig.DistanceStart) = Math.Round(Int(Val(InputBox("Please enter your odometer state for first use!", "Odometer", 0))), 0)
+            Config(MyConfig.CurrencyUnit) = Globalization.NumberFormatInfo.CurrentInfo.CurrencySymbol
             If System.Globalization.RegionInfo.CurrentRegion.IsMetric = True Then
-                Config(3) = "km"
+                Config(MyConfig.MetricsUnit) = "km"
             Else
-                Config(3) = "m"
+                Config(MyConfig.MetricsUnit) = "m"
             End If
-            Config(8) = frmFuel.Font.Size - 1
+            Config(MyConfig.FontSize) = frmFuel.Font.Size - 1
             ' A shortest side of 240 or less is treated as QVGA, with factor 1 and font 8.
             ' Otherwise the factor is 2 and the font 7.
             If Math.Min(frmFuel.Width, frmFuel.Height) <= 240 Then
-                Config(9) = 1
-                Config(8) = "8"
+                Config(MyConfig.ScreenMultiplicator) = 1
+                Config(MyConfig.FontSize) = "8"
             Else
-                Config(9) = 2
-                Config(8) = "7"
+                Config(MyConfig.ScreenMultiplicator) = 2
+                Config(MyConfig.FontSize) = "7"
             End If
             DoSaveConfig = True
         End If
@@ -209,7 +208,7 @@ Module mdlConfig
                 End If
             Next
         Next
-        ' This runs after the check, so Config(0) already holds a valid value.
+        ' This runs after the check, so the DistanceAddType setting already holds a valid value.
         SetUpTripFix()
         If DoSaveConfig Then
             SaveConfig()
@@ -238,9 +237,9 @@ Module mdlConfig
         Dim TempConfig() As String = Config.Clone()
 
         ' Check for needed Updates
-        Dim TempConfigCheck1() As Byte = {7, 6, 2, 4, 3}
+        Dim TempConfigCheck1() As Byte = {MyConfig.BackgroundColor, MyConfig.ForegroundColor, MyConfig.CurrencyUnit, MyConfig.FuelAmountUnit, MyConfig.MetricsUnit}
         Dim TempConfigCheck2() As Byte = {}
-        Dim TempConfigCheck3() As Byte = {2, 4, 3, 8, 9, 0, 1, 5}
+        Dim TempConfigCheck3() As Byte = {MyConfig.CurrencyUnit, MyConfig.FuelAmountUnit, MyConfig.MetricsUnit, MyConfig.FontSize, MyConfig.ScreenMultiplicator, MyConfig.DistanceAddType, MyConfig.DistanceStart, MyConfig.LastGraphType}
 
         ' Do now Save
         For I As Integer = 0 To 11
@@ -261,7 +260,7 @@ Module mdlConfig
             End If
         Next
         ' Do a Draw Icon Menu Update
-        If TempConfig(10) <> Config(10) Then
+        If TempConfig(MyConfig.IconSet) <> Config(MyConfig.IconSet) Then
             PreDrawIcons()
             PreDrawMenu()
             NeedRedraw = True
@@ -283,7 +282,7 @@ Module mdlConfig
         Next
     End Sub
     Private Sub SetUpTripFix()
-        If Config(0) <> "total" Then
+        If Config(MyConfig.DistanceAddType) <> "total" Then
             TripFix = 1
         Else
             TripFix = 100

@@ -176,9 +176,9 @@ Module mdlGraphics
     Public Sub PreDrawIcons()
         Dim str As String
         Dim deltaX As Integer
-        ' Icons are square with a side equal to the menu bar height, 48 pixels times the Config(9)
-        ' scale, so Config(9) = 2 gives 96.
-        MenuDrawSize.Height = CInt(48 * Config(9))
+        ' Icons are square with a side equal to the menu bar height, 48 pixels times the
+        ' scale, so a scale of 2 gives 96.
+        MenuDrawSize.Height = CInt(48 * Config(MyConfig.ScreenMultiplicator))
         IconSize.Height = MenuDrawSize.Height
         IconSize.Width = MenuDrawSize.Height
 
@@ -189,10 +189,10 @@ Module mdlGraphics
 
         CreateBackBufferIcon(MenuLoc.Stats)
         With MenuIcon
-            ' Theme image path is AppPath\gfx\<Config(10)>\<Config(10)>-MenuStats<height>.jpg. The
+            ' Theme image path is AppPath\gfx\<IconSet>\<IconSet>-MenuStats<height>.jpg. The
             ' height is part of the name, so each scale needs its own file, and the image is drawn
             ' at 0,0 without scaling. Without the file a vector icon is drawn in ForegroundColor.
-            str = AppPath & "\gfx\" & Config(10) & "\" & Config(10) & "-MenuStats" & IconSize.Height & ".jpg"
+            str = AppPath & "\gfx\" & Config(MyConfig.IconSet) & "\" & Config(MyConfig.IconSet) & "-MenuStats" & IconSize.Height & ".jpg"
             If IO.File.Exists(str) Then
                 Using IconImage As New Bitmap(str) : .DrawImage(IconImage, 0, 0) : End Using
             Else
@@ -204,7 +204,7 @@ Module mdlGraphics
 
         CreateBackBufferIcon(MenuLoc.Graph)
         With MenuIcon
-            str = AppPath & "\gfx\" & Config(10) & "\" & Config(10) & "-MenuGraphs" & IconSize.Height & ".jpg"
+            str = AppPath & "\gfx\" & Config(MyConfig.IconSet) & "\" & Config(MyConfig.IconSet) & "-MenuGraphs" & IconSize.Height & ".jpg"
             If IO.File.Exists(str) Then
                 Using IconImage As New Bitmap(str) : .DrawImage(IconImage, 0, 0) : End Using
             Else
@@ -219,7 +219,7 @@ Module mdlGraphics
 
         CreateBackBufferIcon(MenuLoc.All)
         With MenuIcon
-            str = AppPath & "\gfx\" & Config(10) & "\" & Config(10) & "-MenuList" & IconSize.Height & ".jpg"
+            str = AppPath & "\gfx\" & Config(MyConfig.IconSet) & "\" & Config(MyConfig.IconSet) & "-MenuList" & IconSize.Height & ".jpg"
             If IO.File.Exists(str) Then
                 Using IconImage As New Bitmap(str) : .DrawImage(IconImage, 0, 0) : End Using
             Else
@@ -233,7 +233,7 @@ Module mdlGraphics
 
         CreateBackBufferIcon(MenuLoc.Add)
         With MenuIcon
-            str = AppPath & "\gfx\" & Config(10) & "\" & Config(10) & "-MenuAdd" & IconSize.Height & ".jpg"
+            str = AppPath & "\gfx\" & Config(MyConfig.IconSet) & "\" & Config(MyConfig.IconSet) & "-MenuAdd" & IconSize.Height & ".jpg"
             If IO.File.Exists(str) Then
                 Using IconImage As New Bitmap(str) : .DrawImage(IconImage, 0, 0) : End Using
             Else
@@ -244,7 +244,7 @@ Module mdlGraphics
 
         CreateBackBufferIcon(MenuLoc.Config)
         With MenuIcon
-            str = AppPath & "\gfx\" & Config(10) & "\" & Config(10) & "-MenuConfig" & IconSize.Height & ".jpg"
+            str = AppPath & "\gfx\" & Config(MyConfig.IconSet) & "\" & Config(MyConfig.IconSet) & "-MenuConfig" & IconSize.Height & ".jpg"
             If IO.File.Exists(str) Then
                 Using IconImage As New Bitmap(str) : .DrawImage(IconImage, 0, 0) : End Using
             Else
@@ -261,7 +261,7 @@ Module mdlGraphics
 
         CreateBackBufferIcon(MenuLoc.About)
         With MenuIcon
-            str = AppPath & "\gfx\" & Config(10) & "\" & Config(10) & "-MenuHelp" & IconSize.Height & ".jpg"
+            str = AppPath & "\gfx\" & Config(MyConfig.IconSet) & "\" & Config(MyConfig.IconSet) & "-MenuHelp" & IconSize.Height & ".jpg"
             If IO.File.Exists(str) Then
                 Using IconImage As New Bitmap(str) : .DrawImage(IconImage, 0, 0) : End Using
             Else
@@ -276,7 +276,7 @@ Module mdlGraphics
 
         CreateBackBufferIcon(MenuLoc.EndMenu)
         With MenuIcon
-            str = AppPath & "\gfx\" & Config(10) & "\" & Config(10) & "-MenuExit" & IconSize.Height & ".jpg"
+            str = AppPath & "\gfx\" & Config(MyConfig.IconSet) & "\" & Config(MyConfig.IconSet) & "-MenuExit" & IconSize.Height & ".jpg"
             If IO.File.Exists(str) Then
                 Using IconImage As New Bitmap(str) : .DrawImage(IconImage, 0, 0) : End Using
             Else
@@ -344,8 +344,8 @@ Module mdlGraphics
         ' The pen and brush fields were built with white and black when the module loaded, so they
         ' are rebuilt here after the colours are read; everything drawn below depends on this
         ' order.
-        ForegroundColor = Hex2RGB(Config(6))
-        BackgroundColor = Hex2RGB(Config(7))
+        ForegroundColor = Hex2RGB(Config(MyConfig.ForegroundColor))
+        BackgroundColor = Hex2RGB(Config(MyConfig.BackgroundColor))
 
         BlackDrawingPen = New Pen(ForegroundColor, 1)
         BlackDrawingBrush = New SolidBrush(ForegroundColor)
@@ -393,11 +393,11 @@ Module mdlGraphics
         For deltaY = 0 To StringArray.GetLength(0) - 1
             For deltaX = 0 To StringArray.GetLength(1) - 1
                 TextSize = Buffer.MeasureString(StringArray(deltaY, deltaX), frmFuel.Font)
-                ' The table starts at x0 = StatTextSize.Width + 4 * Config(9) and splits the rest
+                ' The table starts at x0 = StatTextSize.Width + 4 * scale and splits the rest
                 ' into four columns of w = (InnerDrawSize.Width - x0) / 4. Each text is centred at
                 ' x0 + w * (deltaX + 0.5). Example: width 240, label width 100, scale 1 give x0 =
                 ' 104 and w = 34, so column 1 is centred at 155.
-                LineLength = CInt((StatTextSize.Width + 4 * Config(9) + (InnerDrawSize.Width - StatTextSize.Width - 4 * Config(9)) / 4 * (deltaX + 1) - (StatTextSize.Width + 4 * Config(9) + (InnerDrawSize.Width - StatTextSize.Width - 4 * Config(9)) / 4 * deltaX)) / 2 + (StatTextSize.Width + 4 * Config(9) + (InnerDrawSize.Width - StatTextSize.Width - 4 * Config(9)) / 4 * deltaX) - TextSize.Width / 2)
+                LineLength = CInt((StatTextSize.Width + 4 * Config(MyConfig.ScreenMultiplicator) + (InnerDrawSize.Width - StatTextSize.Width - 4 * Config(MyConfig.ScreenMultiplicator)) / 4 * (deltaX + 1) - (StatTextSize.Width + 4 * Config(MyConfig.ScreenMultiplicator) + (InnerDrawSize.Width - StatTextSize.Width - 4 * Config(MyConfig.ScreenMultiplicator)) / 4 * deltaX)) / 2 + (StatTextSize.Width + 4 * Config(MyConfig.ScreenMultiplicator) + (InnerDrawSize.Width - StatTextSize.Width - 4 * Config(MyConfig.ScreenMultiplicator)) / 4 * deltaX) - TextSize.Width / 2)
                 Buffer.DrawString(StringArray(deltaY, deltaX), frmFuel.Font, BlackDrawingBrush, LineLength, 2 + (deltaY * FontLineHeight * 2))
 
             Next
@@ -406,12 +406,12 @@ Module mdlGraphics
         'Linie zwischen den Zeilen
         For deltaY = 1 To StringArray.GetLength(0) - 1
             ' Separators sit half a line above each row, which are two line heights apart.
-            Buffer.DrawLine(BlackDrawingPen, CInt(2 * Config(9)), CInt(FontLineHeight * 2 * deltaY - FontLineHeight / 2), CInt(InnerDrawSize.Width - 2 * Config(9)), CInt(FontLineHeight * 2 * deltaY - FontLineHeight / 2))
+            Buffer.DrawLine(BlackDrawingPen, CInt(2 * Config(MyConfig.ScreenMultiplicator)), CInt(FontLineHeight * 2 * deltaY - FontLineHeight / 2), CInt(InnerDrawSize.Width - 2 * Config(MyConfig.ScreenMultiplicator)), CInt(FontLineHeight * 2 * deltaY - FontLineHeight / 2))
         Next
 
         'Liniien vor der Zahl
         For deltaX = 0 To StringArray.GetLength(1) - 1
-            Buffer.DrawLine(BlackDrawingPen, CInt(StatTextSize.Width + 4 * Config(9) + (InnerDrawSize.Width - StatTextSize.Width - 4 * Config(9)) / 4 * deltaX), CInt(2 * Config(9)), CInt(StatTextSize.Width + 4 * Config(9) + (InnerDrawSize.Width - StatTextSize.Width - 4 * Config(9)) / 4 * deltaX), CInt(StatTextSize.Height + 2 * Config(9)))
+            Buffer.DrawLine(BlackDrawingPen, CInt(StatTextSize.Width + 4 * Config(MyConfig.ScreenMultiplicator) + (InnerDrawSize.Width - StatTextSize.Width - 4 * Config(MyConfig.ScreenMultiplicator)) / 4 * deltaX), CInt(2 * Config(MyConfig.ScreenMultiplicator)), CInt(StatTextSize.Width + 4 * Config(MyConfig.ScreenMultiplicator) + (InnerDrawSize.Width - StatTextSize.Width - 4 * Config(MyConfig.ScreenMultiplicator)) / 4 * deltaX), CInt(StatTextSize.Height + 2 * Config(MyConfig.ScreenMultiplicator)))
         Next
     End Sub
 
@@ -441,8 +441,8 @@ Module mdlGraphics
         If MaxGraphItems = 0 Or MaxGraphItems >= FuelList.Length Then MaxGraphItems = FuelList.Length - 1
 
 
-        ButtonDrawingRightSize.Width = (36 * Config(9))
-        ButtonDrawingBottomSize.Height = (36 * Config(9))
+        ButtonDrawingRightSize.Width = (36 * Config(MyConfig.ScreenMultiplicator))
+        ButtonDrawingBottomSize.Height = (36 * Config(MyConfig.ScreenMultiplicator))
 
         GraphDrawingSize.Width = InnerDrawSize.Width - ButtonDrawingRightSize.Width
         GraphDrawingSize.Height = InnerDrawSize.Height - ButtonDrawingBottomSize.Height
@@ -450,11 +450,11 @@ Module mdlGraphics
         ' bottom row the full width. Otherwise the right column takes the full height and the
         ' bottom row only the plot width.
         If GraphDrawingSize.Height > GraphDrawingSize.Width Then
-            ButtonDrawingRightSize.Height = (GraphDrawingSize.Height) - 2 * Config(9)
+            ButtonDrawingRightSize.Height = (GraphDrawingSize.Height) - 2 * Config(MyConfig.ScreenMultiplicator)
             ButtonDrawingBottomSize.Width = InnerDrawSize.Width
         Else
             ButtonDrawingRightSize.Height = InnerDrawSize.Height
-            ButtonDrawingBottomSize.Width = GraphDrawingSize.Width - 2 * Config(9)
+            ButtonDrawingBottomSize.Width = GraphDrawingSize.Width - 2 * Config(MyConfig.ScreenMultiplicator)
         End If
         ' Five buttons on each side split the space evenly, rounded up, so that a tap at the far
         ' edge still falls on the fifth button.
@@ -464,43 +464,43 @@ Module mdlGraphics
 
             ' The selected count is drawn outlined and the rest filled with text in the background
             ' colour. The fifth button stands for all entries when MaxGraphItems equals
-            ' ItemMax(2).
-            If (VisibleCountArray(ButtonID, 0) = MaxGraphItems And MaxGraphItems <> ItemMax(2)) Or ButtonID = 4 And MaxGraphItems = ItemMax(2) Then
-                Buffer.DrawRectangle(BlackDrawingPen, GraphDrawingSize.Width, CInt(ButtonID * ButtonRightItemHeight + 2 * Config(9)), CInt(ButtonDrawingRightSize.Width - 2 * Config(9)), CInt(ButtonRightItemHeight - 4 * Config(9)))
+            ' ItemMax(MenuLoc.All).
+            If (VisibleCountArray(ButtonID, ConfigType.Value) = MaxGraphItems And MaxGraphItems <> ItemMax(MenuLoc.All)) Or ButtonID = 4 And MaxGraphItems = ItemMax(MenuLoc.All) Then
+                Buffer.DrawRectangle(BlackDrawingPen, GraphDrawingSize.Width, CInt(ButtonID * ButtonRightItemHeight + 2 * Config(MyConfig.ScreenMultiplicator)), CInt(ButtonDrawingRightSize.Width - 2 * Config(MyConfig.ScreenMultiplicator)), CInt(ButtonRightItemHeight - 4 * Config(MyConfig.ScreenMultiplicator)))
                 GraphTextBrush = BlackDrawingBrush
             Else
 
-                Buffer.FillRectangle(BlackDrawingBrush, GraphDrawingSize.Width, CInt(ButtonID * ButtonRightItemHeight + 2 * Config(9)), CInt(ButtonDrawingRightSize.Width - 2 * Config(9)), CInt(ButtonRightItemHeight - 4 * Config(9)))
+                Buffer.FillRectangle(BlackDrawingBrush, GraphDrawingSize.Width, CInt(ButtonID * ButtonRightItemHeight + 2 * Config(MyConfig.ScreenMultiplicator)), CInt(ButtonDrawingRightSize.Width - 2 * Config(MyConfig.ScreenMultiplicator)), CInt(ButtonRightItemHeight - 4 * Config(MyConfig.ScreenMultiplicator)))
                 GraphTextBrush = WhiteDrawingBrush
             End If
-            Buffer.DrawString(VisibleCountArray(ButtonID, 1), frmFuel.Font, GraphTextBrush, CSng(GraphDrawingSize.Width + ButtonDrawingRightSize.Width / 2 - VisibleCountSize(ButtonID).Width / 2), CSng(ButtonID * ButtonRightItemHeight + ButtonRightItemHeight / 2 - VisibleCountSize(ButtonID).Height / 2))
+            Buffer.DrawString(VisibleCountArray(ButtonID, ConfigType.Text), frmFuel.Font, GraphTextBrush, CSng(GraphDrawingSize.Width + ButtonDrawingRightSize.Width / 2 - VisibleCountSize(ButtonID).Width / 2), CSng(ButtonID * ButtonRightItemHeight + ButtonRightItemHeight / 2 - VisibleCountSize(ButtonID).Height / 2))
             ' A shown series has an outlined toggle; a hidden one has a filled toggle.
             If ShowGraph(ButtonID) = True Then
-                Buffer.DrawRectangle(BlackDrawingPen, CInt(ButtonID * ButtonBottomItemWidth + 1 * Config(9)), CInt(GraphDrawingSize.Height), CInt(ButtonBottomItemWidth - 2 * Config(9)), CInt(ButtonDrawingBottomSize.Height - 1 * Config(9)))
+                Buffer.DrawRectangle(BlackDrawingPen, CInt(ButtonID * ButtonBottomItemWidth + 1 * Config(MyConfig.ScreenMultiplicator)), CInt(GraphDrawingSize.Height), CInt(ButtonBottomItemWidth - 2 * Config(MyConfig.ScreenMultiplicator)), CInt(ButtonDrawingBottomSize.Height - 1 * Config(MyConfig.ScreenMultiplicator)))
                 GraphTextBrush = BlackDrawingBrush
             Else
 
-                Buffer.FillRectangle(BlackDrawingBrush, CInt(ButtonID * ButtonBottomItemWidth + 1 * Config(9)), CInt(GraphDrawingSize.Height), CInt(ButtonBottomItemWidth - 2 * Config(9)), CInt(ButtonDrawingBottomSize.Height - 1 * Config(9)))
+                Buffer.FillRectangle(BlackDrawingBrush, CInt(ButtonID * ButtonBottomItemWidth + 1 * Config(MyConfig.ScreenMultiplicator)), CInt(GraphDrawingSize.Height), CInt(ButtonBottomItemWidth - 2 * Config(MyConfig.ScreenMultiplicator)), CInt(ButtonDrawingBottomSize.Height - 1 * Config(MyConfig.ScreenMultiplicator)))
                 GraphTextBrush = WhiteDrawingBrush
             End If
 
             ' Two rings in the series colour act as its legend mark.
-            Buffer.DrawEllipse(GraphDrawPen(ButtonID), CInt(ButtonID * ButtonBottomItemWidth + 4 * Config(9)), CInt(GraphDrawingSize.Height + 4 * Config(9)), CInt(4 * Config(9)), CInt(4 * Config(9)))
-            Buffer.DrawEllipse(GraphDrawPen(ButtonID), CInt(ButtonID * ButtonBottomItemWidth + 5 * Config(9)), CInt(GraphDrawingSize.Height + 5 * Config(9)), CInt(2 * Config(9)), CInt(2 * Config(9)))
+            Buffer.DrawEllipse(GraphDrawPen(ButtonID), CInt(ButtonID * ButtonBottomItemWidth + 4 * Config(MyConfig.ScreenMultiplicator)), CInt(GraphDrawingSize.Height + 4 * Config(MyConfig.ScreenMultiplicator)), CInt(4 * Config(MyConfig.ScreenMultiplicator)), CInt(4 * Config(MyConfig.ScreenMultiplicator)))
+            Buffer.DrawEllipse(GraphDrawPen(ButtonID), CInt(ButtonID * ButtonBottomItemWidth + 5 * Config(MyConfig.ScreenMultiplicator)), CInt(GraphDrawingSize.Height + 5 * Config(MyConfig.ScreenMultiplicator)), CInt(2 * Config(MyConfig.ScreenMultiplicator)), CInt(2 * Config(MyConfig.ScreenMultiplicator)))
             Buffer.DrawString(VisibleGraphArray(ButtonID), frmFuel.Font, GraphTextBrush, CSng(ButtonID * ButtonBottomItemWidth + ButtonBottomItemWidth / 2 - VisibleGraphSize(ButtonID).Width / 2), CSng(GraphDrawingSize.Height + ButtonDrawingBottomSize.Height / 2 - VisibleGraphSize(ButtonID).Height / 2))
         Next
         ' Cleared after the buttons, so the plot area is blank whatever the button loop left
         ' there.
         Buffer.FillRectangle(WhiteDrawingBrush, 0, 0, GraphDrawingSize.Width, GraphDrawingSize.Height)
-        ' Axes are inset 12 * Config(9) from the left and bottom, and the lines stop 6 * Config(9)
+        ' Axes are inset 12 * scale from the left and bottom, and the lines stop 6 * scale
         ' short of the edges.
-        Buffer.DrawLine(BlackDrawingPen, CInt(6 * Config(9)), CInt(deltaY * GraphDrawingSize.Height + GraphDrawingSize.Height - 12 * Config(9)), CInt(GraphDrawingSize.Width - 12 * Config(9)), CInt(deltaY * GraphDrawingSize.Height + GraphDrawingSize.Height - 12 * Config(9)))
-        Buffer.DrawLine(BlackDrawingPen, CInt(12 * Config(9)), CInt(deltaY * GraphDrawingSize.Height + 6 * Config(9)), CInt(12 * Config(9)), CInt(deltaY * GraphDrawingSize.Height + GraphDrawingSize.Height - 6 * Config(9)))
+        Buffer.DrawLine(BlackDrawingPen, CInt(6 * Config(MyConfig.ScreenMultiplicator)), CInt(deltaY * GraphDrawingSize.Height + GraphDrawingSize.Height - 12 * Config(MyConfig.ScreenMultiplicator)), CInt(GraphDrawingSize.Width - 12 * Config(MyConfig.ScreenMultiplicator)), CInt(deltaY * GraphDrawingSize.Height + GraphDrawingSize.Height - 12 * Config(MyConfig.ScreenMultiplicator)))
+        Buffer.DrawLine(BlackDrawingPen, CInt(12 * Config(MyConfig.ScreenMultiplicator)), CInt(deltaY * GraphDrawingSize.Height + 6 * Config(MyConfig.ScreenMultiplicator)), CInt(12 * Config(MyConfig.ScreenMultiplicator)), CInt(deltaY * GraphDrawingSize.Height + GraphDrawingSize.Height - 6 * Config(MyConfig.ScreenMultiplicator)))
         If MaxGraphItems > 0 Then
-            ' Point i sits at 12 * Config(9) + i * step with step = (width - 24 * Config(9)) /
+            ' Point i sits at 12 * scale + i * step with step = (width - 24 * scale) /
             ' MaxGraphItems. Example: width 204, scale 1 and 9 items give 20 pixels per point.
-            ItemWidth.Width = CSng((GraphDrawingSize.Width - 24 * Config(9)) / MaxGraphItems)
-            ItemWidth.Height = CSng(GraphDrawingSize.Height - 24 * Config(9))
+            ItemWidth.Width = CSng((GraphDrawingSize.Width - 24 * Config(MyConfig.ScreenMultiplicator)) / MaxGraphItems)
+            ItemWidth.Height = CSng(GraphDrawingSize.Height - 24 * Config(MyConfig.ScreenMultiplicator))
             ' Each series is scaled to its own maximum so that it fills the plot height. The floor
             ' keeps a zero maximum from dividing by zero. Example: maximum 600 km on a 196-pixel
             ' plot gives 0.327 px per km, so 300 km sits 98 pixels up.
@@ -509,35 +509,35 @@ Module mdlGraphics
             ' MaxGraphItems are used.
             For deltaX = MaxGraphItems To 1 Step -1
 
-                Buffer.DrawLine(DimGrayDrawingPen, CInt(deltaX * ItemWidth.Width + 12 * Config(9)), CInt(deltaY * GraphDrawingSize.Height + 6 * Config(9)), CInt(deltaX * ItemWidth.Width + 12 * Config(9)), CInt(deltaY * GraphDrawingSize.Height + GraphDrawingSize.Height - 6 * Config(9)))
+                Buffer.DrawLine(DimGrayDrawingPen, CInt(deltaX * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt(deltaY * GraphDrawingSize.Height + 6 * Config(MyConfig.ScreenMultiplicator)), CInt(deltaX * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt(deltaY * GraphDrawingSize.Height + GraphDrawingSize.Height - 6 * Config(MyConfig.ScreenMultiplicator)))
                 If ShowGraph(0) = True Then
                     HeightPerKiloMeter = ItemWidth.Height / Math.Max(0.01, Stats.MinMax.Max.KiloMeters)
-                    Buffer.DrawLine(GraphDrawPen(0), CInt(deltaX * ItemWidth.Width + 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX).KiloMeters * HeightPerKiloMeter - 12 * Config(9)), CInt((deltaX - 1) * ItemWidth.Width + 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX - 1).KiloMeters * HeightPerKiloMeter - 12 * Config(9)))
+                    Buffer.DrawLine(GraphDrawPen(0), CInt(deltaX * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX).KiloMeters * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaX - 1) * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX - 1).KiloMeters * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)))
                     ' The series have different scales, so an average line is drawn only when this
                     ' series is the only one shown.
-                    If ((ShowGraph(1) = False And ShowGraph(2) = False) And (ShowGraph(3) = False And ShowGraph(4) = False)) Then Buffer.DrawLine(GraphDrawPen(0), CInt(12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.KiloMeters * HeightPerKiloMeter - 12 * Config(9)), CInt(GraphDrawingSize.Width - 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.KiloMeters * HeightPerKiloMeter - 12 * Config(9)))
+                    If ((ShowGraph(1) = False And ShowGraph(2) = False) And (ShowGraph(3) = False And ShowGraph(4) = False)) Then Buffer.DrawLine(GraphDrawPen(0), CInt(12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.KiloMeters * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)), CInt(GraphDrawingSize.Width - 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.KiloMeters * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)))
                 End If
                 If ShowGraph(1) = True Then
                     HeightPerKiloMeter = ItemWidth.Height / Math.Max(0.01, Stats.MinMax.Max.FuelAmount)
-                    Buffer.DrawLine(GraphDrawPen(1), CInt(deltaX * ItemWidth.Width + 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX).FuelAmount * HeightPerKiloMeter - 12 * Config(9)), CInt((deltaX - 1) * ItemWidth.Width + 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX - 1).FuelAmount * HeightPerKiloMeter - 12 * Config(9)))
-                    If ((ShowGraph(0) = False And ShowGraph(2) = False) And (ShowGraph(3) = False And ShowGraph(4) = False)) Then Buffer.DrawLine(GraphDrawPen(1), CInt(12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.FuelAmount * HeightPerKiloMeter - 12 * Config(9)), CInt(GraphDrawingSize.Width - 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.FuelAmount * HeightPerKiloMeter - 12 * Config(9)))
+                    Buffer.DrawLine(GraphDrawPen(1), CInt(deltaX * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX).FuelAmount * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaX - 1) * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX - 1).FuelAmount * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)))
+                    If ((ShowGraph(0) = False And ShowGraph(2) = False) And (ShowGraph(3) = False And ShowGraph(4) = False)) Then Buffer.DrawLine(GraphDrawPen(1), CInt(12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.FuelAmount * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)), CInt(GraphDrawingSize.Width - 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.FuelAmount * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)))
                 End If
 
                 If ShowGraph(2) = True Then
                     ' The price series uses a floor of 0.001 rather than 0.01.
                     HeightPerKiloMeter = ItemWidth.Height / Math.Max(0.001, Stats.MinMax.Max.PricePerLiter)
-                    Buffer.DrawLine(GraphDrawPen(2), CInt(deltaX * ItemWidth.Width + 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX).PricePerLiter * HeightPerKiloMeter - 12 * Config(9)), CInt((deltaX - 1) * ItemWidth.Width + 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX - 1).PricePerLiter * HeightPerKiloMeter - 12 * Config(9)))
-                    If ((ShowGraph(1) = False And ShowGraph(0) = False) And (ShowGraph(3) = False And ShowGraph(4) = False)) Then Buffer.DrawLine(GraphDrawPen(2), CInt(12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.PricePerLiter * HeightPerKiloMeter - 12 * Config(9)), CInt(GraphDrawingSize.Width - 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.PricePerLiter * HeightPerKiloMeter - 12 * Config(9)))
+                    Buffer.DrawLine(GraphDrawPen(2), CInt(deltaX * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX).PricePerLiter * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaX - 1) * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX - 1).PricePerLiter * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)))
+                    If ((ShowGraph(1) = False And ShowGraph(0) = False) And (ShowGraph(3) = False And ShowGraph(4) = False)) Then Buffer.DrawLine(GraphDrawPen(2), CInt(12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.PricePerLiter * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)), CInt(GraphDrawingSize.Width - 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.PricePerLiter * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)))
                 End If
                 If ShowGraph(3) = True Then
                     HeightPerKiloMeter = ItemWidth.Height / Math.Max(0.01, Stats.MinMax.Max.TimeDiff)
-                    Buffer.DrawLine(GraphDrawPen(3), CInt(deltaX * ItemWidth.Width + 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX).TimeDiff * HeightPerKiloMeter - 12 * Config(9)), CInt((deltaX - 1) * ItemWidth.Width + 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX - 1).TimeDiff * HeightPerKiloMeter - 12 * Config(9)))
-                    If ((ShowGraph(1) = False And ShowGraph(2) = False) And (ShowGraph(0) = False And ShowGraph(4) = False)) Then Buffer.DrawLine(GraphDrawPen(3), CInt(12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.TimeDiff * HeightPerKiloMeter - 12 * Config(9)), CInt(GraphDrawingSize.Width - 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.TimeDiff * HeightPerKiloMeter - 12 * Config(9)))
+                    Buffer.DrawLine(GraphDrawPen(3), CInt(deltaX * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX).TimeDiff * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaX - 1) * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX - 1).TimeDiff * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)))
+                    If ((ShowGraph(1) = False And ShowGraph(2) = False) And (ShowGraph(0) = False And ShowGraph(4) = False)) Then Buffer.DrawLine(GraphDrawPen(3), CInt(12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.TimeDiff * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)), CInt(GraphDrawingSize.Width - 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.TimeDiff * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)))
                 End If
                 If ShowGraph(4) = True Then
-                    ' Config(5) selects which consumption figure is plotted; both the line and the
+                    ' LastGraphType selects which consumption figure is plotted; both the line and the
                     ' average follow it.
-                    If Config(5) <> ConfigShow(5, 1, 0) Then
+                    If Config(MyConfig.LastGraphType) <> ConfigShow(MyConfig.LastGraphType, 1, 0) Then
                         RightPos = Stats.MinMax.Max.ConsumptionPer100
                         AverageValue = Stats.Average.ConsumptionPer100
                         OldPosition(0) = FuelList(deltaX - 1).ConsumptionPer100
@@ -550,8 +550,8 @@ Module mdlGraphics
                         OldPosition(1) = FuelList(deltaX).MilesPerGallon
                     End If
                     HeightPerKiloMeter = ItemWidth.Height / Math.Max(0.01, RightPos)
-                    Buffer.DrawLine(GraphDrawPen(4), CInt(deltaX * ItemWidth.Width + 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - OldPosition(1) * HeightPerKiloMeter - 12 * Config(9)), CInt((deltaX - 1) * ItemWidth.Width + 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - OldPosition(0) * HeightPerKiloMeter - 12 * Config(9)))
-                    If ((ShowGraph(1) = False And ShowGraph(2) = False) And (ShowGraph(3) = False And ShowGraph(0) = False)) Then Buffer.DrawLine(GraphDrawPen(4), CInt(12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - AverageValue * HeightPerKiloMeter - 12 * Config(9)), CInt(GraphDrawingSize.Width - 12 * Config(9)), CInt((deltaY + 1) * GraphDrawingSize.Height - AverageValue * HeightPerKiloMeter - 12 * Config(9)))
+                    Buffer.DrawLine(GraphDrawPen(4), CInt(deltaX * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - OldPosition(1) * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaX - 1) * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - OldPosition(0) * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)))
+                    If ((ShowGraph(1) = False And ShowGraph(2) = False) And (ShowGraph(3) = False And ShowGraph(0) = False)) Then Buffer.DrawLine(GraphDrawPen(4), CInt(12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - AverageValue * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)), CInt(GraphDrawingSize.Width - 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - AverageValue * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)))
                 End If
             Next deltaX
         End If
@@ -583,7 +583,7 @@ Module mdlGraphics
     ''' </summary>
     Public Sub PreDrawAll()
         CreateOwnBackBuffer(MenuLoc.All, ObjectHeight(MenuLoc.All) * (ItemMax(MenuLoc.All) + 1))
-        Dim Margin As Single = BlackDrawingPen.Width * 4 * CSng(Config(9))
+        Dim Margin As Single = BlackDrawingPen.Width * 4 * CSng(Config(MyConfig.ScreenMultiplicator))
         Dim NumberWidth As Single = Buffer.MeasureString(CStr(FuelList.Length) & " ", frmFuel.Font).Width
         Dim RowTop As Single
         Dim Entry As Integer
@@ -599,10 +599,10 @@ Module mdlGraphics
                 Exit For
             End If
             With FuelList(Entry)
-                ValueString = .KiloMeters & " " & Config(3) & vbCrLf & _
-                              .FuelAmount & " " & Config(4) & vbCrLf & _
-                              .PriceAmount & " " & Config(2) & vbCrLf & _
-                              .PricePerLiter & " " & Config(2) & vbCrLf & _
+                ValueString = .KiloMeters & " " & Config(MyConfig.MetricsUnit) & vbCrLf & _
+                              .FuelAmount & " " & Config(MyConfig.FuelAmountUnit) & vbCrLf & _
+                              .PriceAmount & " " & Config(MyConfig.CurrencyUnit) & vbCrLf & _
+                              .PricePerLiter & " " & Config(MyConfig.CurrencyUnit) & vbCrLf & _
                               .ConsumptionPer100 & vbCrLf & _
                               .MilesPerGallon & vbCrLf & _
                               .TimePrint
@@ -621,8 +621,8 @@ Module mdlGraphics
     ''' </summary>
     Public Sub PreDrawAdd(Optional ByVal Redraw As Boolean = False)
         CreateOwnBackBuffer(MenuLoc.Add, ObjectHeight(MenuLoc.Add) * (ItemMax(MenuLoc.Add) + 1))
-        Dim Caption() As String = {"Distance (" & Config(3) & ")", "Fuel (" & Config(4) & ")", "Price p. " & Config(4) & " (" & Config(2) & ")"}
-        Dim LeftMargin As Single = BlackDrawingPen.Width * 2 * CSng(Config(9))
+        Dim Caption() As String = {"Distance (" & Config(MyConfig.MetricsUnit) & ")", "Fuel (" & Config(MyConfig.FuelAmountUnit) & ")", "Price p. " & Config(MyConfig.FuelAmountUnit) & " (" & Config(MyConfig.CurrencyUnit) & ")"}
+        Dim LeftMargin As Single = BlackDrawingPen.Width * 2 * CSng(Config(MyConfig.ScreenMultiplicator))
         Dim HalfHeight As Single = (ObjectHeight(MenuLoc.Add) - FontLineHeight) / 2
         Dim ArrowHeight As Single = HalfHeight - NumberSize(0).Height / 2
         Dim RowTop, Middle, X As Single
@@ -677,7 +677,7 @@ Module mdlGraphics
     ''' </summary>
     Public Sub PreDrawConfig()
         CreateOwnBackBuffer(MenuLoc.Config, ObjectHeight(MenuLoc.Config) * (ItemMax(MenuLoc.Config) + 1))
-        Dim ArrowWidth As Single = 48 * CSng(Config(9))
+        Dim ArrowWidth As Single = 48 * CSng(Config(MyConfig.ScreenMultiplicator))
         Dim RowTop As Single
         Dim OptionText As String
 
@@ -729,7 +729,7 @@ Module mdlGraphics
         If tmrDirectX.Enabled = False Then
             Buffer.Dispose()
             Buffer = Graphics.FromImage(BufferBitMap(MenuLoc.About))
-            Buffer.FillEllipse(Brushes.Red, CInt(InnerDrawSize.Width - (Config(9) * 2 + (Config(9) * 16))), CInt(Config(9) * 2), CInt(Config(9) * 16), CInt(Config(9) * 16))
+            Buffer.FillEllipse(Brushes.Red, CInt(InnerDrawSize.Width - (Config(MyConfig.ScreenMultiplicator) * 2 + (Config(MyConfig.ScreenMultiplicator) * 16))), CInt(Config(MyConfig.ScreenMultiplicator) * 2), CInt(Config(MyConfig.ScreenMultiplicator) * 16), CInt(Config(MyConfig.ScreenMultiplicator) * 16))
         End If
     End Sub
 
@@ -748,7 +748,7 @@ Module mdlGraphics
         ' 100.
         If ObjectHeight(CurrentLocation) * (ItemMax(CurrentLocation) + 1) > InnerDrawSize.Height Then
             'Size of the Bar
-            BackBufferDraw.FillRectangle(Brushes.Gray, CInt(frmFuel.pctDraw.Width - (4 * Config(9))), CInt(0 - CurrentPosition(CurrentLocation).Y / (ObjectHeight(CurrentLocation) * (ItemMax(CurrentLocation) + 1)) * InnerDrawSize.Height), CInt(4 * Config(9)), CInt(InnerDrawSize.Height * InnerDrawSize.Height / (ObjectHeight(CurrentLocation) * (ItemMax(CurrentLocation) + 1))))
+            BackBufferDraw.FillRectangle(Brushes.Gray, CInt(frmFuel.pctDraw.Width - (4 * Config(MyConfig.ScreenMultiplicator))), CInt(0 - CurrentPosition(CurrentLocation).Y / (ObjectHeight(CurrentLocation) * (ItemMax(CurrentLocation) + 1)) * InnerDrawSize.Height), CInt(4 * Config(MyConfig.ScreenMultiplicator)), CInt(InnerDrawSize.Height * InnerDrawSize.Height / (ObjectHeight(CurrentLocation) * (ItemMax(CurrentLocation) + 1))))
         End If
         BackBufferDraw.DrawLine(BlackDrawingPen, 0, InnerDrawSize.Height, frmFuel.pctDraw.Width, InnerDrawSize.Height)
         ' The menu goes one pixel below the separator line at InnerDrawSize.Height.

@@ -181,7 +181,7 @@ Module mdlSQL
         ' In "total" mode the entry is an odometer reading, not a trip distance. Subtracting the
         ' previous reading gives the trip. For example, a reading of 12450 after a DistanceState
         ' of 12000 (TripFix 1) stores 450.
-        If Config(0) = "total" Then
+        If Config(MyConfig.DistanceAddType) = "total" Then
             KiloMeters *= TripFix
             KiloMeters -= Stats.All.DistanceState
         End If
@@ -237,7 +237,7 @@ Module mdlSQL
 
         ' As in AddFuelData, the reading is scaled by TripFix. The trip is taken from the state
         ' before this entry, which leaves out the entry's own old distance and every later one.
-        If Config(0) = "total" Then
+        If Config(MyConfig.DistanceAddType) = "total" Then
             KiloMeters *= TripFix
             KiloMeters -= Edited.DistanceState - Edited.KiloMeters
         End If
@@ -346,7 +346,7 @@ Module mdlSQL
         ' the newest-first list) to the newest, so each entry gets the cumulative distance after
         ' it. For example, base 10000 with trips 400 and 500 gives 10400 and 10900. The final
         ' value is the latest reading that AddFuelData subtracts.
-        Stats.All.DistanceState = CDbl(Config(1))
+        Stats.All.DistanceState = CDbl(Config(MyConfig.DistanceStart))
 
         For i = MyCount - 1 To 0 Step -1
             Stats.All.DistanceState += FuelList(i).KiloMeters
@@ -354,9 +354,9 @@ Module mdlSQL
         Next
 
         If GetOverViewFix() = 0 Then
-            ItemMax(2) = OverViewItemCount + OverViewBufferCount - 1
+            ItemMax(MenuLoc.All) = OverViewItemCount + OverViewBufferCount - 1
         Else
-            ItemMax(2) = FuelList.Length - OverViewPage * OverViewItemCount + (OverViewBufferCount - 1) - 1
+            ItemMax(MenuLoc.All) = FuelList.Length - OverViewPage * OverViewItemCount + (OverViewBufferCount - 1) - 1
         End If
 
         ' Min starts at MaxValue so the first interval always replaces it. It is reset to 0 below
@@ -382,7 +382,7 @@ Module mdlSQL
 
         sqlConn.Close()
 
-        If ItemMax(2) = 0 Then
+        If ItemMax(MenuLoc.All) = 0 Then
             Call ClearFuelStats()
         End If
 

@@ -46,13 +46,13 @@ Module mdlStartUp
         CreateBackBuffer()
 
 
-        IconText(0) = "Statistics"
-        IconText(1) = "Graphs"
-        IconText(2) = "List"
-        IconText(3) = "Add"
-        IconText(4) = "Config"
-        IconText(5) = "Help/About"
-        IconText(6) = "Exit"
+        IconText(MenuLoc.Stats) = "Statistics"
+        IconText(MenuLoc.Graph) = "Graphs"
+        IconText(MenuLoc.All) = "List"
+        IconText(MenuLoc.Add) = "Add"
+        IconText(MenuLoc.Config) = "Config"
+        IconText(MenuLoc.About) = "Help/About"
+        IconText(MenuLoc.EndMenu) = "Exit"
         For i As Integer = 0 To 6
             IconTextSize(i) = BackBuffer.MeasureString(IconText(i), frmFuel.Font)
         Next
@@ -66,20 +66,20 @@ Module mdlStartUp
         Dim LastGraphText As String
         ' Column 0 holds the value and column 1 the label; "0" stands for "All".
         Dim ConfigNumbers(4, 1) As String
-        ConfigNumbers(0, 0) = "3"           'Value
-        ConfigNumbers(0, 1) = "3"           'String
-        ConfigNumbers(1, 0) = "7"
-        ConfigNumbers(1, 1) = "7"
-        ConfigNumbers(2, 0) = "15"
-        ConfigNumbers(2, 1) = "15"
-        ConfigNumbers(3, 0) = "30"
-        ConfigNumbers(3, 1) = "30"
-        ConfigNumbers(4, 0) = "0"           'Value
-        ConfigNumbers(4, 1) = "All"         'Text
+        ConfigNumbers(0, ConfigType.Value) = "3"
+        ConfigNumbers(0, ConfigType.Text) = "3"
+        ConfigNumbers(1, ConfigType.Value) = "7"
+        ConfigNumbers(1, ConfigType.Text) = "7"
+        ConfigNumbers(2, ConfigType.Value) = "15"
+        ConfigNumbers(2, ConfigType.Text) = "15"
+        ConfigNumbers(3, ConfigType.Value) = "30"
+        ConfigNumbers(3, ConfigType.Text) = "30"
+        ConfigNumbers(4, ConfigType.Value) = "0"
+        ConfigNumbers(4, ConfigType.Text) = "All"
         VisibleCountArray = ConfigNumbers
         ReDim VisibleCountSize(VisibleCountArray.Length - 1)
         For i As Integer = 0 To 4
-            VisibleCountSize(i) = BackBuffer.MeasureString(VisibleCountArray(i, 1), frmFuel.Font)
+            VisibleCountSize(i) = BackBuffer.MeasureString(VisibleCountArray(i, ConfigType.Text), frmFuel.Font)
         Next
 
         ' Compares against the name column of entry 1. For example, with units "L" and "km", a
@@ -113,7 +113,7 @@ Module mdlStartUp
         ConstTempSize = BackBuffer.MeasureString(ConstTempString, frmFuel.Font)
         ' Seven text lines plus pen width × 8 × multiplier. For example, height 98, pen width 1
         ' and multiplier 2 give 114.
-        ObjectHeight(2) = CInt(ConstTempSize.Height + (BlackDrawingPen.Width * 1 * 8 * CDbl(Config(MyConfig.ScreenMultiplicator))))
+        ObjectHeight(MenuLoc.All) = CInt(ConstTempSize.Height + (BlackDrawingPen.Width * 1 * 8 * CDbl(Config(MyConfig.ScreenMultiplicator))))
         StatText = "Distance" & vbCrLf & vbCrLf & _
                    "Fuel" & vbCrLf & vbCrLf & _
                    "Price" & vbCrLf & vbCrLf & _
@@ -127,10 +127,10 @@ Module mdlStartUp
         ' Two extra breaks above and three below pad the statistics block.
         StatTextSize = BackBuffer.MeasureString(vbCrLf & vbCrLf & StatText & vbCrLf & vbCrLf & vbCrLf, frmFuel.Font)
         ' Trims half a line. For example, height 300 with 20-pixel lines gives 290.
-        ObjectHeight(0) = CInt(StatTextSize.Height - (FontLineHeight / 2))
+        ObjectHeight(MenuLoc.Stats) = CInt(StatTextSize.Height - (FontLineHeight / 2))
         ' For example, 15-pixel lines and multiplier 2 give 105 + 8 = 113.
-        ObjectHeight(3) = CInt((FontLineHeight * 7) + CDbl(Config(MyConfig.ScreenMultiplicator)) * (1 * 4))
-        ItemMax(3) = 3
+        ObjectHeight(MenuLoc.Add) = CInt((FontLineHeight * 7) + CDbl(Config(MyConfig.ScreenMultiplicator)) * (1 * 4))
+        ItemMax(MenuLoc.Add) = 3
         For i As Integer = 0 To 9
             NumberSize(i) = BackBuffer.MeasureString(CStr(i), frmFuel.Font)
         Next
@@ -144,8 +144,8 @@ Module mdlStartUp
             ConfigNameSize(SetFontLoop) = BackBuffer.MeasureString(ConfigName(SetFontLoop), frmFuel.Font)
         Next
         ' One slot per config entry plus one: 12 + 1 = 13.
-        ItemMax(4) = MyConfig.EndConfig + 1
-        ObjectHeight(4) = CInt(FontLineHeight * 5.5)
+        ItemMax(MenuLoc.Config) = MyConfig.EndConfig + 1
+        ObjectHeight(MenuLoc.Config) = CInt(FontLineHeight * 5.5)
         isStartUp = True
         SelectFuelData()
         'Start Rendering

@@ -75,7 +75,7 @@ Public Class JobTests
         Assert.Equal(MenuLoc.Add, CurrentLocation)
         ' 450 is split into the digits 0,4,5,0 . 0,0,0
         Assert.Equal(CByte(4), AddNumbers(0, 1))
-        Dim X As Integer = CInt(BlackDrawingPen.Width * 2 * CDbl(Config(9)) + ArrowCountPerLine * 1.5)
+        Dim X As Integer = CInt(BlackDrawingPen.Width * 2 * CDbl(Config(MyConfig.ScreenMultiplicator)) + ArrowCountPerLine * 1.5)
         Tap(X, CInt(FontLineHeight + 3))
         Assert.Equal(CByte(5), AddNumbers(0, 1))
         Tap(X, ObjectHeight(MenuLoc.Add) - 3)
@@ -126,7 +126,7 @@ Public Class JobTests
         Assert.True(CurrentAboutPosition > Position)
         Tap(50, 50)
         Assert.False(tmrDirectX.Enabled)
-        Assert.Equal(Color.Red.ToArgb(), BufferBitMap(MenuLoc.About).GetPixel(CInt(InnerDrawSize.Width - 10 * CDbl(Config(9))), CInt(10 * CDbl(Config(9)))).ToArgb())
+        Assert.Equal(Color.Red.ToArgb(), BufferBitMap(MenuLoc.About).GetPixel(CInt(InnerDrawSize.Width - 10 * CDbl(Config(MyConfig.ScreenMultiplicator))), CInt(10 * CDbl(Config(MyConfig.ScreenMultiplicator)))).ToArgb())
         Tap(50, 50)
         Assert.True(tmrDirectX.Enabled)
         tmrDirectX.Enabled = False
