@@ -25,7 +25,7 @@ Public Class frmFuel
         '******Calculate Item selected by Mouse******
 
         'Calculate if any status-bar arrow is pressed and what one
-        Dim MenuScrollingOffset As Integer = -CShort(CurrentLocation) / (MenuItemCount - 1) * (Math.Max(MenuDrawSize.Width, (IconSize.Width + 1) * MenuItemCount) - MenuDrawSize.Width)
+        Dim MenuScrollingOffset As Integer = -CurrentLocation / (MenuItemCount - 1) * (Math.Max(MenuDrawSize.Width, (IconSize.Width + 1) * MenuItemCount) - MenuDrawSize.Width)
         ' The slot width is at least one icon plus 1 pixel, e.g. width 240, 6 items and 32-pixel
         ' icons give 40-pixel slots, so X=130 is item 3.
         Dim MenuPosition As MenuLoc = Int((e.X - MenuScrollingOffset) / Math.Max(MenuDrawSize.Width / MenuItemCount, (IconSize.Width + 1)))
@@ -249,7 +249,6 @@ Public Class frmFuel
                         ' Each row starts with a FontLineHeight label band that takes no digit
                         ' taps.
                         If e.Y - CurrentPosition(MenuLoc.Add).Y < (tempI + 1) * ObjectHeight(MenuLoc.Add) And e.Y - CurrentPosition(MenuLoc.Add).Y > tempI * ObjectHeight(MenuLoc.Add) + FontLineHeight Then
-                            MouseOffset = Math.Max(0, Int((e.X - BlackDrawingPen.Width * 2 * Config(MyConfig.ScreenMultiplicator)) / ArrowCountPerLine))
                             ' The split is the middle of the digit area, e.g. height 60 and label
                             ' 20 make row 1's digits span 80-120 with 100 separating add from
                             ' remove.
@@ -429,7 +428,6 @@ Public Class frmFuel
 
         ' One pixel below the menu height is left out of the inner area.
         InnerDrawSize.Height = pctDraw.Height - MenuDrawSize.Height - 1
-        ArrowCountPerLine = CInt(InnerDrawSize.Width / 8)
         'Re-Calculate Object Height
         ObjectHeight(MenuLoc.Graph) = InnerDrawSize.Height
         ObjectHeight(MenuLoc.About) = InnerDrawSize.Height

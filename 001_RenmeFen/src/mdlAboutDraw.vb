@@ -65,7 +65,7 @@ Module mdlAboutDraw
         ElseIf PosIgnore < PosN And PosIgnore <> 0 Then
             ' The same jump, but without the cursor.
             AboutText = Replace(AboutText, "$", "", 1, 1)
-            DrawTextTemp = Mid(AboutText, CurrentRange(0), PosIgnore - 1) + ""
+            DrawTextTemp = Mid(AboutText, CurrentRange(0), PosIgnore - 1)
             CurrentAboutPosition = PosIgnore - 1
         End If
 

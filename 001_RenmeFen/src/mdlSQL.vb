@@ -30,7 +30,6 @@ Module mdlSQL
 
         Dim NewStats As FuelStats
 
-        sqlConn = Nothing
         sqlConn = New Data.SqlServerCe.SqlCeConnection("Data Source=" & DataPath)
 
         SQLText = "SELECT * FROM Stats"
@@ -78,7 +77,6 @@ Module mdlSQL
 
         Dim NewStats As FuelStats
 
-        sqlConn = Nothing
         sqlConn = New Data.SqlServerCe.SqlCeConnection("Data Source=" & DataPath)
 
         SQLText = "SELECT * FROM Stats"
@@ -139,7 +137,6 @@ Module mdlSQL
         Dim SQLCommand As Data.SqlServerCe.SqlCeCommand
         Dim SQLText As String
 
-        sqlConn = Nothing
         sqlConn = New Data.SqlServerCe.SqlCeConnection("Data Source=" & DataPath)
 
         SQLText = "UPDATE Stats SET " & _
@@ -148,8 +145,6 @@ Module mdlSQL
                   "priceamount = @priceamount"
 
         sqlConn.Open()
-
-        SQLCommand = New Data.SqlServerCe.SqlCeCommand(SQLText, sqlConn)
 
         SQLCommand = New Data.SqlServerCe.SqlCeCommand(SQLText, sqlConn)
         SQLCommand.Parameters.AddWithValue("@kilometers", 0)
@@ -172,7 +167,6 @@ Module mdlSQL
         ' matching time order.
         TimePrint = Format(Date.Now, "yyyy-MM-dd HH:mm")
 
-        sqlConn = Nothing
         sqlConn = New Data.SqlServerCe.SqlCeConnection("Data Source=" & DataPath)
 
         SQLText = "INSERT INTO FuelData (kilometers, fuelamount, priceamount, consumptionper100, priceperliter, timeprint) VALUES (@kilometers, @fuelamount, @priceamount, @consumptionper100, @priceperliter, @timeprint)"
@@ -221,7 +215,6 @@ Module mdlSQL
 
         TimePrint = Edited.TimePrint
 
-        sqlConn = Nothing
         sqlConn = New Data.SqlServerCe.SqlCeConnection("Data Source=" & DataPath)
 
         SQLText = "UPDATE FuelData SET " & _
@@ -269,7 +262,6 @@ Module mdlSQL
         Dim SQLCommand As Data.SqlServerCe.SqlCeCommand
         Dim SQLText As String
 
-        sqlConn = Nothing
         sqlConn = New Data.SqlServerCe.SqlCeConnection("Data Source=" & DataPath)
 
         SQLText = "DELETE FROM FuelData WHERE id = @id"
@@ -303,7 +295,6 @@ Module mdlSQL
         Dim MyCount As Integer
         Dim MyCounts As Integer
 
-        sqlConn = Nothing
         sqlConn = New Data.SqlServerCe.SqlCeConnection("Data Source=" & DataPath)
 
         SQLText = "SELECT * FROM FuelData ORDER BY timeprint DESC"
@@ -366,7 +357,7 @@ Module mdlSQL
 
         ' Each entry is compared with the next older one, so the oldest entry gets no TimeDiff.
         ' The gap is in days, for example 36 hours gives 1.5.
-        For i = 0 To MyCount - 1 - 1
+        For i = 0 To MyCount - 2
 
             With FuelList(i)
                 .TimeDiff = Math.Round(Date.Parse(FuelList(i).TimePrint).Subtract(Date.Parse(FuelList(i + 1).TimePrint)).TotalHours / 24, 2)
@@ -401,7 +392,6 @@ Module mdlSQL
         Dim SQLText As String
         Dim TimeWord(2) As Date
 
-        sqlConn = Nothing
         sqlConn = New Data.SqlServerCe.SqlCeConnection("Data Source=" & DataPath)
 
         SQLText = "SELECT * FROM Stats"
@@ -588,7 +578,7 @@ Module mdlSQL
 
         Next
 
-        FuelList = CType(TempFuelList.Clone(), FuelData())
+        FuelList = TempFuelList
 
         Call PreDrawAll()
 

@@ -12,9 +12,10 @@ Partial Public Class frmFuel
     ''' TextChanged again, so this runs once more on the result.
     ''' </summary>
     Sub ParseTextbox(ByVal sender As Object)
-        If DirectCast(sender, TextBox).Text <> "" AndAlso (Not IsNumeric(DirectCast(sender, TextBox).Text) OrElse DirectCast(sender, TextBox).Text.StartsWith("-")) Then
-            DirectCast(sender, TextBox).Text = DirectCast(sender, TextBox).Text.Remove(Math.Max(0, DirectCast(sender, TextBox).SelectionStart - 1), Math.Max(1, DirectCast(sender, TextBox).SelectionLength))
-            DirectCast(sender, TextBox).SelectionStart = mdlFunctions.GetWordEnd(DirectCast(sender, TextBox).Text)
+        Dim Box As TextBox = DirectCast(sender, TextBox)
+        If Box.Text <> "" AndAlso (Not IsNumeric(Box.Text) OrElse Box.Text.StartsWith("-")) Then
+            Box.Text = Box.Text.Remove(Math.Max(0, Box.SelectionStart - 1), Math.Max(1, Box.SelectionLength))
+            Box.SelectionStart = mdlFunctions.GetWordEnd(Box.Text)
         End If
     End Sub
 
@@ -69,13 +70,11 @@ Partial Public Class frmFuel
 
     'Mouse Over highlighting
     Private Sub Highlight(ByVal sender As Object, ByVal e As System.EventArgs) Handles rlblMin.MouseEnter, rlblMax.MouseEnter, rlblAverages.MouseEnter, rlblSums.MouseEnter
-        Dim tempLabel As Label = DirectCast(sender, Label)
         ' The late-bound sender.Parent must be a Panel, or DirectCast throws.
         DirectCast(sender.Parent, Panel).BorderStyle = BorderStyle.FixedSingle
     End Sub
 
     Private Sub HighlightNot(ByVal sender As Object, ByVal e As System.EventArgs) Handles rlblMin.MouseLeave, rlblMax.MouseLeave, rlblAverages.MouseLeave, rlblSums.MouseLeave
-        Dim tempLabel As Label = DirectCast(sender, Label)
         DirectCast(sender.Parent, Panel).BorderStyle = BorderStyle.None
     End Sub
 

@@ -100,7 +100,7 @@ Public Class frmFuel
         tempMouseDown = True
 
         'Set the item so you can delete it or see a graph 
-        SelectedItem = Int((e.Y - CurrentPosition.Y) / CInt(ObjectHeight))
+        SelectedItem = Int((e.Y - CurrentPosition.Y) / ObjectHeight)
 
         'Remember the start position; -1 marks that there was no move yet
         tempStartPosition.X = e.X

@@ -20,8 +20,7 @@ Module mdlSQL
     ''' The UPDATE has no WHERE, so Stats must hold exactly one row.
     ''' </summary>
     Private Sub AddFuelStats(ByVal KiloMeters As Double, ByVal FuelAmount As Double, ByVal PriceAmount As Double, ByVal PricePerLiter As Double)
-        Dim sqlConnection1 As SqlCeConnection = Nothing
-        sqlConnection1 = New SqlCeConnection("Data Source=" & DataPath)
+        Dim sqlConnection1 As New SqlCeConnection("Data Source=" & DataPath)
         Dim Reader As SqlCeDataReader
         Dim Command As SqlCeCommand
         Dim Query As String
@@ -53,8 +52,7 @@ Module mdlSQL
     ''' run before the row is overwritten or deleted.
     ''' </summary>
     Private Sub RemoveFuelStats(ByVal ID As Integer)
-        Dim sqlConnection1 As SqlCeConnection = Nothing
-        sqlConnection1 = New SqlCeConnection("Data Source=" & DataPath)
+        Dim sqlConnection1 As New SqlCeConnection("Data Source=" & DataPath)
         Dim Reader As SqlCeDataReader
         Dim Command As SqlCeCommand
         Dim Query As String
@@ -95,15 +93,13 @@ Module mdlSQL
     End Sub
 
     Private Sub ClearFuelStats()
-        Dim sqlConnection1 As SqlCeConnection = Nothing
-        sqlConnection1 = New SqlCeConnection("Data Source=" & DataPath)
+        Dim sqlConnection1 As New SqlCeConnection("Data Source=" & DataPath)
         Dim Command As SqlCeCommand
         Dim Query As String
 
         'Löschen
         Query = "UPDATE Stats SET kilometers = @kilometers, fuelamount = @fuelamount, priceamount = @priceamount"
         sqlConnection1.Open()
-        Command = New SqlCeCommand(Query, sqlConnection1)
         Command = New SqlCeCommand(Query, sqlConnection1)
         Command.Parameters.AddWithValue("@kilometers", 0)
         Command.Parameters.AddWithValue("@fuelamount", 0)
@@ -121,7 +117,6 @@ Module mdlSQL
         ' relies on. Entries made in the same minute tie.
         Dim NowTime As String = Format(Date.Now, "yyyy-MM-dd HH:mm")
 
-        sqlConnection1 = Nothing
         sqlConnection1 = New SqlCeConnection("Data Source=" & DataPath)
         Query = "INSERT INTO FuelData (kilometers, fuelamount, priceamount, consumptionper100, priceperliter, timeprint) VALUES (@kilometers, @fuelamount, @priceamount, @consumptionper100, @priceperliter, @timeprint)"
         sqlConnection1.Open()
@@ -148,7 +143,6 @@ Module mdlSQL
         ' The entry keeps the refuel time the list holds for it, so it keeps its place.
         Dim NowTime As String = Array.Find(FuelList, Function(Entry) Entry.ID = ID).TimePrint
 
-        sqlConnection1 = Nothing
         sqlConnection1 = New SqlCeConnection("Data Source=" & DataPath)
         Query = "UPDATE FuelData SET kilometers = @kilometers, fuelamount = @fuelamount, priceamount = @priceamount, priceperliter = @priceperliter, consumptionper100 = @consumptionper100, timeprint = @timeprint WHERE id = @id"
         sqlConnection1.Open()
@@ -170,8 +164,7 @@ Module mdlSQL
     'Daten löschen
     Public Sub DeleteFuelData(ID As Integer)
         RemoveFuelStats(ID)
-        Dim sqlConnection1 As SqlCeConnection = Nothing
-        sqlConnection1 = New SqlCeConnection("Data Source=" & DataPath)
+        Dim sqlConnection1 As New SqlCeConnection("Data Source=" & DataPath)
         Dim Command As SqlCeCommand
         Dim Query As String
 
@@ -187,8 +180,7 @@ Module mdlSQL
 
     'Daten auswählen
     Public Sub SelectFuelData()
-        Dim sqlConnection1 As SqlCeConnection = Nothing
-        sqlConnection1 = New SqlCeConnection("Data Source=" & DataPath)
+        Dim sqlConnection1 As New SqlCeConnection("Data Source=" & DataPath)
         Dim Reader As SqlCeDataReader
         Dim Command As SqlCeCommand
         Dim Query As String
@@ -231,8 +223,7 @@ Module mdlSQL
 
     'Statistiken assambeln
     Public Sub SelectStatData(ByVal MyCount As Integer)
-        Dim sqlConnection1 As SqlCeConnection = Nothing
-        sqlConnection1 = New SqlCeConnection("Data Source=" & DataPath)
+        Dim sqlConnection1 As New SqlCeConnection("Data Source=" & DataPath)
         Dim Reader As SqlCeDataReader
         Dim Command As SqlCeCommand
         Dim Query As String
@@ -348,8 +339,7 @@ Module mdlSQL
     'Datenbank als CSV exportieren
     Public Sub ExportCSV()
         Dim ExportString As String = """id"";""kilometers"";""fuelamount"";""priceamount"";""priceperliter"";""consumptionper100"";""timeprint"""
-        Dim sqlConnection1 As SqlCeConnection = Nothing
-        sqlConnection1 = New SqlCeConnection("Data Source=" & DataPath)
+        Dim sqlConnection1 As New SqlCeConnection("Data Source=" & DataPath)
         Dim Reader As SqlCeDataReader
         Dim Command As SqlCeCommand
         Dim Query As String
