@@ -239,12 +239,12 @@ Public Class frmFuel
                 End If
             ElseIf CurrentLocation = MenuLoc.Add Then
 
-                ' There are 8 columns of ArrowCountPerLine pixels after the left margin: 0-6 are
+                ' There are 8 columns of AddColumnWidth pixels after the left margin: 0-6 are
                 ' digits and 7 is the input field. Max(0, ...) keeps a left-edge tap from going
                 ' negative in a Byte.
-                Dim MouseOffset As Byte = Math.Max(0, Int((e.X - BlackDrawingPen.Width * 2 * Config(MyConfig.ScreenMultiplicator)) / ArrowCountPerLine))
+                Dim MouseOffset As Byte = Math.Max(0, Int((e.X - BlackDrawingPen.Width * 2 * Config(MyConfig.ScreenMultiplicator)) / AddColumnWidth))
 
-                If e.Y - CurrentPosition(MenuLoc.Add).Y < ObjectHeight(MenuLoc.Add) * 3 And e.X < (BlackDrawingPen.Width * 2 * Config(MyConfig.ScreenMultiplicator) + 7 * ArrowCountPerLine) Then
+                If e.Y - CurrentPosition(MenuLoc.Add).Y < ObjectHeight(MenuLoc.Add) * 3 And e.X < (BlackDrawingPen.Width * 2 * Config(MyConfig.ScreenMultiplicator) + 7 * AddColumnWidth) Then
                     For tempI As Integer = 0 To 2
                         ' Each row starts with a FontLineHeight label band that takes no digit
                         ' taps.
@@ -265,7 +265,7 @@ Public Class frmFuel
                         End If
                     Next
 
-                ElseIf MouseOffset = 7 And SelectedItem <= 2 And e.X >= BlackDrawingPen.Width * 2 * Config(MyConfig.ScreenMultiplicator) + 7 * ArrowCountPerLine Then
+                ElseIf MouseOffset = 7 And SelectedItem <= 2 And e.X >= BlackDrawingPen.Width * 2 * Config(MyConfig.ScreenMultiplicator) + 7 * AddColumnWidth Then
                     'Fill in auto values
                     Dim TempFill As Single
                     For tempI As Integer = 0 To 2
@@ -310,17 +310,17 @@ Public Class frmFuel
                 If e.X > GraphDrawingSize.Width Or e.Y > GraphDrawingSize.Height Then
                     ' Bottom buttons 0-4 toggle series and higher ones set the item count; on the
                     ' right edge it is the other way round.
-                    Dim ButtonLBICount As Byte = Int(e.X / ButtonBottomItemWidth)
-                    Dim ButtonLRICount As Byte = Int(e.Y / ButtonRightItemHeight)
+                    Dim BottomButton As Byte = Int(e.X / ButtonBottomItemWidth)
+                    Dim RightButton As Byte = Int(e.Y / ButtonRightItemHeight)
                     Dim Selector As String = ""
                     If e.Y > GraphDrawingSize.Height Then
-                        If ButtonLBICount > 4 Then
+                        If BottomButton > 4 Then
                             Selector = "y"
                         Else
                             Selector = "x"
                         End If
                     ElseIf e.X > GraphDrawingSize.Width Then
-                        If ButtonLRICount > 4 Then
+                        If RightButton > 4 Then
                             Selector = "x"
                         Else
                             Selector = "y"
@@ -328,10 +328,10 @@ Public Class frmFuel
                     End If
 
                     If Selector = "x" Then
-                        ShowGraph(ButtonLBICount) = Not ShowGraph(ButtonLBICount)
+                        ShowGraph(BottomButton) = Not ShowGraph(BottomButton)
                     ElseIf Selector = "y" Then
                         ' The tapped row of VisibleCountArray sets how many items the graph shows.
-                        MaxGraphItems = VisibleCountArray(ButtonLRICount, ConfigType.Value)
+                        MaxGraphItems = VisibleCountArray(RightButton, ConfigType.Value)
                     End If
                     PreDrawGraphs()
                     NeedRedraw = True
@@ -424,7 +424,7 @@ Public Class frmFuel
         MenuDrawSize.Width = pctDraw.Width
 
         ' Eight columns per line, e.g. 240 pixels give 30 pixels each.
-        ArrowCountPerLine = CInt(InnerDrawSize.Width / 8)
+        AddColumnWidth = CInt(InnerDrawSize.Width / 8)
 
         ' One pixel below the menu height is left out of the inner area.
         InnerDrawSize.Height = pctDraw.Height - MenuDrawSize.Height - 1

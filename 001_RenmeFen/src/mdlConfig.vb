@@ -237,9 +237,9 @@ Module mdlConfig
         Dim TempConfig() As String = Config.Clone()
 
         ' Check for needed Updates
-        Dim TempConfigCheck1() As Byte = {MyConfig.BackgroundColor, MyConfig.ForegroundColor, MyConfig.CurrencyUnit, MyConfig.FuelAmountUnit, MyConfig.MetricsUnit}
-        Dim TempConfigCheck2() As Byte = {}
-        Dim TempConfigCheck3() As Byte = {MyConfig.CurrencyUnit, MyConfig.FuelAmountUnit, MyConfig.MetricsUnit, MyConfig.FontSize, MyConfig.ScreenMultiplicator, MyConfig.DistanceAddType, MyConfig.DistanceStart, MyConfig.LastGraphType}
+        Dim RedrawConfigs() As Byte = {MyConfig.BackgroundColor, MyConfig.ForegroundColor, MyConfig.CurrencyUnit, MyConfig.FuelAmountUnit, MyConfig.MetricsUnit}
+        Dim StatTextConfigs() As Byte = {}
+        Dim StartUpConfigs() As Byte = {MyConfig.CurrencyUnit, MyConfig.FuelAmountUnit, MyConfig.MetricsUnit, MyConfig.FontSize, MyConfig.ScreenMultiplicator, MyConfig.DistanceAddType, MyConfig.DistanceStart, MyConfig.LastGraphType}
 
         ' Do now Save
         For I As Integer = 0 To 11
@@ -253,8 +253,8 @@ Module mdlConfig
         SaveConfig()
 
         ' Do a Start Up Update
-        For I As Integer = 0 To TempConfigCheck3.Length - 1
-            If TempConfig(TempConfigCheck3(I)) <> Config(TempConfigCheck3(I)) Then
+        For I As Integer = 0 To StartUpConfigs.Length - 1
+            If TempConfig(StartUpConfigs(I)) <> Config(StartUpConfigs(I)) Then
                 StartUp()
                 Exit Sub
             End If
@@ -266,15 +266,15 @@ Module mdlConfig
             NeedRedraw = True
         End If
         ' Do a Stat Text Recalc
-        For I As Integer = 0 To TempConfigCheck2.Length - 1
-            If TempConfig(TempConfigCheck2(I)) <> Config(TempConfigCheck2(I)) Then
+        For I As Integer = 0 To StatTextConfigs.Length - 1
+            If TempConfig(StatTextConfigs(I)) <> Config(StatTextConfigs(I)) Then
                 StatTextSize = BackBuffer.MeasureString("" & vbCrLf & vbCrLf & StatText & vbCrLf & vbCrLf & vbCrLf & "", frmFuel.Font)
                 Exit For
             End If
         Next
         ' Do a Just Draw Update
-        For I As Integer = 0 To TempConfigCheck1.Length - 1
-            If TempConfig(TempConfigCheck1(I)) <> Config(TempConfigCheck1(I)) Then
+        For I As Integer = 0 To RedrawConfigs.Length - 1
+            If TempConfig(RedrawConfigs(I)) <> Config(RedrawConfigs(I)) Then
                 PreDraw()
                 NeedRedraw = True
                 Exit For

@@ -65,19 +65,19 @@ Module mdlGraphics
 
 
     '----------- :: Ellapsed Time Update
-    Private timer_ As Long
+    Private LastEllapsedTime As Long
 
     Public Sub UpdateEllapsedTime()
-        ' The first call only seeds timer_ and leaves EllapsedTime at its previous value (0 at
-        ' start).
-        If timer_ = 0 Then
-            timer_ = Environment.TickCount
+        ' The first call only seeds LastEllapsedTime and leaves EllapsedTime at its previous value
+        ' (0 at start).
+        If LastEllapsedTime = 0 Then
+            LastEllapsedTime = Environment.TickCount
         Else
             ' Clamped to at least 1 ms, so two calls in the same tick still give a non-zero
             ' elapsed time; the tick count is taken twice, so a tick passing between the reads is
             ' not counted.
-            EllapsedTime = Math.Max(1, Environment.TickCount - timer_)
-            timer_ = Environment.TickCount
+            EllapsedTime = Math.Max(1, Environment.TickCount - LastEllapsedTime)
+            LastEllapsedTime = Environment.TickCount
         End If
 
     End Sub
@@ -371,7 +371,7 @@ Module mdlGraphics
         Buffer.DrawString(StatText, frmFuel.Font, BlackDrawingBrush, 2, FontLineHeight * 2)
 
         Dim TextSize As SizeF
-        Dim LineLength As Integer
+        Dim TextLeft As Integer
         Dim deltaX As Integer
         Dim deltaY As Integer
         ' The first and last rows are headings. A row whose first cell is empty has no total
@@ -397,8 +397,8 @@ Module mdlGraphics
                 ' into four columns of w = (InnerDrawSize.Width - x0) / 4. Each text is centred at
                 ' x0 + w * (deltaX + 0.5). Example: width 240, label width 100, scale 1 give x0 =
                 ' 104 and w = 34, so column 1 is centred at 155.
-                LineLength = CInt((StatTextSize.Width + 4 * Config(MyConfig.ScreenMultiplicator) + (InnerDrawSize.Width - StatTextSize.Width - 4 * Config(MyConfig.ScreenMultiplicator)) / 4 * (deltaX + 1) - (StatTextSize.Width + 4 * Config(MyConfig.ScreenMultiplicator) + (InnerDrawSize.Width - StatTextSize.Width - 4 * Config(MyConfig.ScreenMultiplicator)) / 4 * deltaX)) / 2 + (StatTextSize.Width + 4 * Config(MyConfig.ScreenMultiplicator) + (InnerDrawSize.Width - StatTextSize.Width - 4 * Config(MyConfig.ScreenMultiplicator)) / 4 * deltaX) - TextSize.Width / 2)
-                Buffer.DrawString(StringArray(deltaY, deltaX), frmFuel.Font, BlackDrawingBrush, LineLength, 2 + (deltaY * FontLineHeight * 2))
+                TextLeft = CInt((StatTextSize.Width + 4 * Config(MyConfig.ScreenMultiplicator) + (InnerDrawSize.Width - StatTextSize.Width - 4 * Config(MyConfig.ScreenMultiplicator)) / 4 * (deltaX + 1) - (StatTextSize.Width + 4 * Config(MyConfig.ScreenMultiplicator) + (InnerDrawSize.Width - StatTextSize.Width - 4 * Config(MyConfig.ScreenMultiplicator)) / 4 * deltaX)) / 2 + (StatTextSize.Width + 4 * Config(MyConfig.ScreenMultiplicator) + (InnerDrawSize.Width - StatTextSize.Width - 4 * Config(MyConfig.ScreenMultiplicator)) / 4 * deltaX) - TextSize.Width / 2)
+                Buffer.DrawString(StringArray(deltaY, deltaX), frmFuel.Font, BlackDrawingBrush, TextLeft, 2 + (deltaY * FontLineHeight * 2))
 
             Next
         Next
@@ -422,11 +422,11 @@ Module mdlGraphics
         Dim ButtonID As Integer
         Dim GraphDrawPen(4) As Pen
         Dim ItemWidth As SizeF
-        Dim HeightPerKiloMeter As Double
-        Dim RightPos As Double
+        Dim HeightPerUnit As Double
+        Dim MaxValue As Double
         Dim AverageValue As Double
         Dim GraphTextBrush As SolidBrush
-        Dim OldPosition(1) As Double
+        Dim EntryValues(1) As Double
 
         deltaY = 0 'An der ersten Zeile zu zeichnen fangen
         GraphDrawPen(0) = RedGraphDrawingPen
@@ -504,54 +504,54 @@ Module mdlGraphics
             ' Each series is scaled to its own maximum so that it fills the plot height. The floor
             ' keeps a zero maximum from dividing by zero. Example: maximum 600 km on a 196-pixel
             ' plot gives 0.327 px per km, so 300 km sits 98 pixels up.
-            HeightPerKiloMeter = ItemWidth.Height / Math.Max(0.01, Stats.MinMax.Max.KiloMeters)
+            HeightPerUnit = ItemWidth.Height / Math.Max(0.01, Stats.MinMax.Max.KiloMeters)
             ' Each pass draws the segment from entry deltaX back to deltaX - 1, so entries 0 to
             ' MaxGraphItems are used.
             For deltaX = MaxGraphItems To 1 Step -1
 
                 Buffer.DrawLine(DimGrayDrawingPen, CInt(deltaX * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt(deltaY * GraphDrawingSize.Height + 6 * Config(MyConfig.ScreenMultiplicator)), CInt(deltaX * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt(deltaY * GraphDrawingSize.Height + GraphDrawingSize.Height - 6 * Config(MyConfig.ScreenMultiplicator)))
                 If ShowGraph(0) = True Then
-                    HeightPerKiloMeter = ItemWidth.Height / Math.Max(0.01, Stats.MinMax.Max.KiloMeters)
-                    Buffer.DrawLine(GraphDrawPen(0), CInt(deltaX * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX).KiloMeters * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaX - 1) * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX - 1).KiloMeters * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)))
+                    HeightPerUnit = ItemWidth.Height / Math.Max(0.01, Stats.MinMax.Max.KiloMeters)
+                    Buffer.DrawLine(GraphDrawPen(0), CInt(deltaX * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX).KiloMeters * HeightPerUnit - 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaX - 1) * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX - 1).KiloMeters * HeightPerUnit - 12 * Config(MyConfig.ScreenMultiplicator)))
                     ' The series have different scales, so an average line is drawn only when this
                     ' series is the only one shown.
-                    If ((ShowGraph(1) = False And ShowGraph(2) = False) And (ShowGraph(3) = False And ShowGraph(4) = False)) Then Buffer.DrawLine(GraphDrawPen(0), CInt(12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.KiloMeters * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)), CInt(GraphDrawingSize.Width - 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.KiloMeters * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)))
+                    If ((ShowGraph(1) = False And ShowGraph(2) = False) And (ShowGraph(3) = False And ShowGraph(4) = False)) Then Buffer.DrawLine(GraphDrawPen(0), CInt(12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.KiloMeters * HeightPerUnit - 12 * Config(MyConfig.ScreenMultiplicator)), CInt(GraphDrawingSize.Width - 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.KiloMeters * HeightPerUnit - 12 * Config(MyConfig.ScreenMultiplicator)))
                 End If
                 If ShowGraph(1) = True Then
-                    HeightPerKiloMeter = ItemWidth.Height / Math.Max(0.01, Stats.MinMax.Max.FuelAmount)
-                    Buffer.DrawLine(GraphDrawPen(1), CInt(deltaX * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX).FuelAmount * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaX - 1) * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX - 1).FuelAmount * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)))
-                    If ((ShowGraph(0) = False And ShowGraph(2) = False) And (ShowGraph(3) = False And ShowGraph(4) = False)) Then Buffer.DrawLine(GraphDrawPen(1), CInt(12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.FuelAmount * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)), CInt(GraphDrawingSize.Width - 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.FuelAmount * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)))
+                    HeightPerUnit = ItemWidth.Height / Math.Max(0.01, Stats.MinMax.Max.FuelAmount)
+                    Buffer.DrawLine(GraphDrawPen(1), CInt(deltaX * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX).FuelAmount * HeightPerUnit - 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaX - 1) * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX - 1).FuelAmount * HeightPerUnit - 12 * Config(MyConfig.ScreenMultiplicator)))
+                    If ((ShowGraph(0) = False And ShowGraph(2) = False) And (ShowGraph(3) = False And ShowGraph(4) = False)) Then Buffer.DrawLine(GraphDrawPen(1), CInt(12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.FuelAmount * HeightPerUnit - 12 * Config(MyConfig.ScreenMultiplicator)), CInt(GraphDrawingSize.Width - 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.FuelAmount * HeightPerUnit - 12 * Config(MyConfig.ScreenMultiplicator)))
                 End If
 
                 If ShowGraph(2) = True Then
                     ' The price series uses a floor of 0.001 rather than 0.01.
-                    HeightPerKiloMeter = ItemWidth.Height / Math.Max(0.001, Stats.MinMax.Max.PricePerLiter)
-                    Buffer.DrawLine(GraphDrawPen(2), CInt(deltaX * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX).PricePerLiter * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaX - 1) * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX - 1).PricePerLiter * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)))
-                    If ((ShowGraph(1) = False And ShowGraph(0) = False) And (ShowGraph(3) = False And ShowGraph(4) = False)) Then Buffer.DrawLine(GraphDrawPen(2), CInt(12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.PricePerLiter * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)), CInt(GraphDrawingSize.Width - 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.PricePerLiter * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)))
+                    HeightPerUnit = ItemWidth.Height / Math.Max(0.001, Stats.MinMax.Max.PricePerLiter)
+                    Buffer.DrawLine(GraphDrawPen(2), CInt(deltaX * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX).PricePerLiter * HeightPerUnit - 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaX - 1) * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX - 1).PricePerLiter * HeightPerUnit - 12 * Config(MyConfig.ScreenMultiplicator)))
+                    If ((ShowGraph(1) = False And ShowGraph(0) = False) And (ShowGraph(3) = False And ShowGraph(4) = False)) Then Buffer.DrawLine(GraphDrawPen(2), CInt(12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.PricePerLiter * HeightPerUnit - 12 * Config(MyConfig.ScreenMultiplicator)), CInt(GraphDrawingSize.Width - 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.PricePerLiter * HeightPerUnit - 12 * Config(MyConfig.ScreenMultiplicator)))
                 End If
                 If ShowGraph(3) = True Then
-                    HeightPerKiloMeter = ItemWidth.Height / Math.Max(0.01, Stats.MinMax.Max.TimeDiff)
-                    Buffer.DrawLine(GraphDrawPen(3), CInt(deltaX * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX).TimeDiff * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaX - 1) * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX - 1).TimeDiff * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)))
-                    If ((ShowGraph(1) = False And ShowGraph(2) = False) And (ShowGraph(0) = False And ShowGraph(4) = False)) Then Buffer.DrawLine(GraphDrawPen(3), CInt(12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.TimeDiff * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)), CInt(GraphDrawingSize.Width - 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.TimeDiff * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)))
+                    HeightPerUnit = ItemWidth.Height / Math.Max(0.01, Stats.MinMax.Max.TimeDiff)
+                    Buffer.DrawLine(GraphDrawPen(3), CInt(deltaX * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX).TimeDiff * HeightPerUnit - 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaX - 1) * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - FuelList(deltaX - 1).TimeDiff * HeightPerUnit - 12 * Config(MyConfig.ScreenMultiplicator)))
+                    If ((ShowGraph(1) = False And ShowGraph(2) = False) And (ShowGraph(0) = False And ShowGraph(4) = False)) Then Buffer.DrawLine(GraphDrawPen(3), CInt(12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.TimeDiff * HeightPerUnit - 12 * Config(MyConfig.ScreenMultiplicator)), CInt(GraphDrawingSize.Width - 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - Stats.Average.TimeDiff * HeightPerUnit - 12 * Config(MyConfig.ScreenMultiplicator)))
                 End If
                 If ShowGraph(4) = True Then
                     ' LastGraphType selects which consumption figure is plotted; both the line and the
                     ' average follow it.
                     If Config(MyConfig.LastGraphType) <> ConfigShow(MyConfig.LastGraphType, 1, 0) Then
-                        RightPos = Stats.MinMax.Max.ConsumptionPer100
+                        MaxValue = Stats.MinMax.Max.ConsumptionPer100
                         AverageValue = Stats.Average.ConsumptionPer100
-                        OldPosition(0) = FuelList(deltaX - 1).ConsumptionPer100
-                        OldPosition(1) = FuelList(deltaX).ConsumptionPer100
+                        EntryValues(0) = FuelList(deltaX - 1).ConsumptionPer100
+                        EntryValues(1) = FuelList(deltaX).ConsumptionPer100
 
                     Else
-                        RightPos = Stats.MinMax.Max.MilesPerGallon
+                        MaxValue = Stats.MinMax.Max.MilesPerGallon
                         AverageValue = Stats.Average.MilesPerGallon
-                        OldPosition(0) = FuelList(deltaX - 1).MilesPerGallon
-                        OldPosition(1) = FuelList(deltaX).MilesPerGallon
+                        EntryValues(0) = FuelList(deltaX - 1).MilesPerGallon
+                        EntryValues(1) = FuelList(deltaX).MilesPerGallon
                     End If
-                    HeightPerKiloMeter = ItemWidth.Height / Math.Max(0.01, RightPos)
-                    Buffer.DrawLine(GraphDrawPen(4), CInt(deltaX * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - OldPosition(1) * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaX - 1) * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - OldPosition(0) * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)))
-                    If ((ShowGraph(1) = False And ShowGraph(2) = False) And (ShowGraph(3) = False And ShowGraph(0) = False)) Then Buffer.DrawLine(GraphDrawPen(4), CInt(12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - AverageValue * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)), CInt(GraphDrawingSize.Width - 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - AverageValue * HeightPerKiloMeter - 12 * Config(MyConfig.ScreenMultiplicator)))
+                    HeightPerUnit = ItemWidth.Height / Math.Max(0.01, MaxValue)
+                    Buffer.DrawLine(GraphDrawPen(4), CInt(deltaX * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - EntryValues(1) * HeightPerUnit - 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaX - 1) * ItemWidth.Width + 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - EntryValues(0) * HeightPerUnit - 12 * Config(MyConfig.ScreenMultiplicator)))
+                    If ((ShowGraph(1) = False And ShowGraph(2) = False) And (ShowGraph(3) = False And ShowGraph(0) = False)) Then Buffer.DrawLine(GraphDrawPen(4), CInt(12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - AverageValue * HeightPerUnit - 12 * Config(MyConfig.ScreenMultiplicator)), CInt(GraphDrawingSize.Width - 12 * Config(MyConfig.ScreenMultiplicator)), CInt((deltaY + 1) * GraphDrawingSize.Height - AverageValue * HeightPerUnit - 12 * Config(MyConfig.ScreenMultiplicator)))
                 End If
             Next deltaX
         End If
@@ -638,7 +638,7 @@ Module mdlGraphics
             Buffer.DrawString(Caption(Row), frmFuel.Font, BlackDrawingBrush, LeftMargin, RowTop)
             Value = 0
             For Column As Integer = 0 To 6
-                X = LeftMargin + Column * ArrowCountPerLine
+                X = LeftMargin + Column * AddColumnWidth
                 ' Digits outside NumberSpan are cut when the entry is saved.
                 If Column < NumberSpan(Row, 0) Or Column > NumberSpan(Row, 1) Then
                     DigitBrush = DimGrayDrawingBrush
@@ -646,18 +646,18 @@ Module mdlGraphics
                     DigitBrush = BlackDrawingBrush
                     Value += AddNumbers(Row, Column) * 10 ^ (3 - Column)
                 End If
-                DrawArrow(2, New RectangleF(X, RowTop + FontLineHeight, ArrowCountPerLine, ArrowHeight))
-                DrawArrow(3, New RectangleF(X, Middle + NumberSize(0).Height / 2, ArrowCountPerLine, ArrowHeight))
+                DrawArrow(2, New RectangleF(X, RowTop + FontLineHeight, AddColumnWidth, ArrowHeight))
+                DrawArrow(3, New RectangleF(X, Middle + NumberSize(0).Height / 2, AddColumnWidth, ArrowHeight))
                 tempSize = NumberSize(AddNumbers(Row, Column))
-                Buffer.DrawString(CStr(AddNumbers(Row, Column)), frmFuel.Font, DigitBrush, X + (ArrowCountPerLine - tempSize.Width) / 2, Middle - tempSize.Height / 2)
+                Buffer.DrawString(CStr(AddNumbers(Row, Column)), frmFuel.Font, DigitBrush, X + (AddColumnWidth - tempSize.Width) / 2, Middle - tempSize.Height / 2)
             Next
             ' The decimal mark sits between columns 3 and 4.
             tempSize = Buffer.MeasureString(DecimalMark, frmFuel.Font)
-            Buffer.DrawString(DecimalMark, frmFuel.Font, BlackDrawingBrush, LeftMargin + 4 * ArrowCountPerLine - tempSize.Width / 2, Middle - tempSize.Height / 2)
+            Buffer.DrawString(DecimalMark, frmFuel.Font, BlackDrawingBrush, LeftMargin + 4 * AddColumnWidth - tempSize.Width / 2, Middle - tempSize.Height / 2)
             ' Column 7, the input field, with the value as it is saved.
             If Row = 0 Then Value *= TripFix
             FieldText = FormatNumber(Value, NumberSpan(Row, 1) - 3, TriState.True, TriState.False, TriState.False).Replace(DecimalMark, vbCrLf & DecimalMark)
-            X = LeftMargin + 7 * ArrowCountPerLine
+            X = LeftMargin + 7 * AddColumnWidth
             Buffer.DrawRectangle(BlackDrawingPen, X, Middle - NumberFieldSize.Height / 2, InnerDrawSize.Width - X - LeftMargin, NumberFieldSize.Height)
             Buffer.DrawString(FieldText, frmFuel.Font, BlackDrawingBrush, X + LeftMargin, Middle - NumberFieldSize.Height / 2)
         Next

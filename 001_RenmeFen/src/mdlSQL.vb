@@ -390,7 +390,7 @@ Module mdlSQL
         Dim mySqlReader As Data.SqlServerCe.SqlCeDataReader
         Dim SQLCommand As Data.SqlServerCe.SqlCeCommand
         Dim SQLText As String
-        Dim TimeWord(2) As Date
+        Dim TimeStamp(2) As Date
 
         sqlConn = New Data.SqlServerCe.SqlCeConnection("Data Source=" & DataPath)
 
@@ -412,10 +412,10 @@ Module mdlSQL
         ' time length of 0.
         Try
             SQLCommand.CommandText = "SELECT timeprint FROM FuelData ORDER BY timeprint ASC"
-            TimeWord(0) = Date.Parse(SQLCommand.ExecuteScalar())
+            TimeStamp(0) = Date.Parse(SQLCommand.ExecuteScalar())
             SQLCommand.CommandText = "SELECT timeprint FROM FuelData ORDER BY timeprint DESC"
-            TimeWord(1) = Date.Parse(SQLCommand.ExecuteScalar())
-            Stats.All.TimeLength = Math.Round(TimeWord(1).Subtract(TimeWord(0)).TotalHours / 24, 2)
+            TimeStamp(1) = Date.Parse(SQLCommand.ExecuteScalar())
+            Stats.All.TimeLength = Math.Round(TimeStamp(1).Subtract(TimeStamp(0)).TotalHours / 24, 2)
         Catch ex As Exception
             Stats.All.TimeLength = 0
         End Try
@@ -473,10 +473,10 @@ Module mdlSQL
         Stats.MinMax.Min.MilesPerGallon = Math.Round(ReplaceInfinity(1 / (Stats.MinMax.Max.ConsumptionPer100 / 100)), 3)
         Stats.MinMax.Max.MilesPerGallon = Math.Round(ReplaceInfinity(1 / (Stats.MinMax.Min.ConsumptionPer100 / 100)), 3)
 
-        ' Days since the newest refuel. If no timestamp was read, TimeWord(1) keeps the default
-        ' Date. That equals the never-assigned TimeWord(2), so the elapsed time is treated as 0.
-        LeftTimeDiff = Now.Subtract(TimeWord(1)).TotalHours / 24
-        If TimeWord(1) = TimeWord(2) Then
+        ' Days since the newest refuel. If no timestamp was read, TimeStamp(1) keeps the default
+        ' Date. That equals the never-assigned TimeStamp(2), so the elapsed time is treated as 0.
+        LeftTimeDiff = Now.Subtract(TimeStamp(1)).TotalHours / 24
+        If TimeStamp(1) = TimeStamp(2) Then
             LeftTimeDiff = 0
         End If
 

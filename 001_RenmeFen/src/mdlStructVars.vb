@@ -140,7 +140,7 @@ Module mdlStructVars
         Dim Max As AverageStats
     End Structure
 
-    Public ArrowCountPerLine As Integer                     'Used to determine the Number of Arrows before the edit line
+    Public AddColumnWidth As Integer                        'Width of each of the eight columns of the Add screen
 
     Public Structure MyAddStats                             'Used to connect the different add windows
         Dim KiloMeters As Double

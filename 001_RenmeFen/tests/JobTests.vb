@@ -75,7 +75,7 @@ Public Class JobTests
         Assert.Equal(MenuLoc.Add, CurrentLocation)
         ' 450 is split into the digits 0,4,5,0 . 0,0,0
         Assert.Equal(CByte(4), AddNumbers(0, 1))
-        Dim X As Integer = CInt(BlackDrawingPen.Width * 2 * CDbl(Config(MyConfig.ScreenMultiplicator)) + ArrowCountPerLine * 1.5)
+        Dim X As Integer = CInt(BlackDrawingPen.Width * 2 * CDbl(Config(MyConfig.ScreenMultiplicator)) + AddColumnWidth * 1.5)
         Tap(X, CInt(FontLineHeight + 3))
         Assert.Equal(CByte(5), AddNumbers(0, 1))
         Tap(X, ObjectHeight(MenuLoc.Add) - 3)

@@ -141,7 +141,7 @@ Module mdlSQL
         Dim Command As SqlCeCommand
         Dim Query As String
         ' The entry keeps the refuel time the list holds for it, so it keeps its place.
-        Dim NowTime As String = Array.Find(FuelList, Function(Entry) Entry.ID = ID).TimePrint
+        Dim TimePrint As String = Array.Find(FuelList, Function(Entry) Entry.ID = ID).TimePrint
 
         sqlConnection1 = New SqlCeConnection("Data Source=" & DataPath)
         Query = "UPDATE FuelData SET kilometers = @kilometers, fuelamount = @fuelamount, priceamount = @priceamount, priceperliter = @priceperliter, consumptionper100 = @consumptionper100, timeprint = @timeprint WHERE id = @id"
@@ -152,7 +152,7 @@ Module mdlSQL
         Command.Parameters.AddWithValue("@priceamount", PriceAmount)
         Command.Parameters.AddWithValue("@priceperliter", PricePerLiter)
         Command.Parameters.AddWithValue("@consumptionper100", Math.Round((((FuelAmount / KiloMeters) * 100)), 2))
-        Command.Parameters.AddWithValue("@timeprint", NowTime)
+        Command.Parameters.AddWithValue("@timeprint", TimePrint)
         Command.Parameters.AddWithValue("@id", ID)
         Command.ExecuteNonQuery()
         sqlConnection1.Close()
