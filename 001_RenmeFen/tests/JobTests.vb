@@ -1,11 +1,11 @@
 Imports System.IO
 Imports Xunit
 
-''' <summary>One test a job, R1 to R11, through the program's own handlers and routines.</summary>
+''' <summary>One test a job, through the program's own handlers and routines.</summary>
 Public Class JobTests
 
     <Fact>
-    Public Sub R1_StartCopiesTheTemplateAndShowsStatistics()
+    Public Sub StartCopiesTheTemplateAndShowsStatistics()
         Start()
         Assert.Equal(Path.Combine(Folder, "FuelDataV0911.sdf"), DataPath.Replace("\", "/"))
         Assert.True(File.Exists(DataPath))
@@ -17,7 +17,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub R2_TapOnAnIconChangesTheScreen()
+    Public Sub TapOnAnIconChangesTheScreen()
         Start()
         MenuTap(MenuLoc.Graph)
         Assert.Equal(MenuLoc.Graph, CurrentLocation)
@@ -26,7 +26,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub R3_StatisticsOfTwoFills()
+    Public Sub StatisticsOfTwoFills()
         Start()
         AddFuelData(450, 36, 57.56, 1.599)
         AddFuelData(550, 44, 70.36, 1.599)
@@ -40,7 +40,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub R4_GraphButtonsToggleASeriesAndSetTheItemCount()
+    Public Sub GraphButtonsToggleASeriesAndSetTheItemCount()
         Start()
         AddEntries(5)
         MenuTap(MenuLoc.Graph)
@@ -51,7 +51,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub R5_ListPagesForwardAndBackAndDeletes()
+    Public Sub ListPagesForwardAndBackAndDeletes()
         Start()
         AddEntries(7)
         MenuTap(MenuLoc.All)
@@ -68,7 +68,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub R6_DigitTapsChangeTheAddNumbers()
+    Public Sub DigitTapsChangeTheAddNumbers()
         Start()
         AddFuelData(450, 36, 57.56, 1.599)
         MenuTap(MenuLoc.Add)
@@ -87,7 +87,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub R7_ConfigArrowAndSaveChangeTheSetting()
+    Public Sub ConfigArrowAndSaveChangeTheSetting()
         Start()
         MenuTap(MenuLoc.Config)
         RowTap(MyConfig.MetricsUnit, InnerDrawSize.Width - 5)
@@ -99,7 +99,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub R8_ExportAndImportGiveTheSameList()
+    Public Sub ExportAndImportGiveTheSameList()
         Start()
         AddFuelData(450, 36, 57.56, 1.599)
         AddFuelData(550, 44, 70.36, 1.6)
@@ -117,7 +117,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub R9_AboutTypesAndATapPausesIt()
+    Public Sub AboutTypesAndATapPausesIt()
         Start()
         MenuTap(MenuLoc.About)
         Assert.True(tmrDirectX.Enabled)
@@ -133,7 +133,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub R10_DoubleTapOnExitEndsTheProgram()
+    Public Sub DoubleTapOnExitEndsTheProgram()
         Start()
         Dim Shown As frmFuel = Form
         Shown.Show()
@@ -146,7 +146,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub R11_DragAndFlingScrollWithinTheScreen()
+    Public Sub DragAndFlingScrollWithinTheScreen()
         Start()
         MenuTap(MenuLoc.Config)
         Press("OnMouseDown", 100, 300)

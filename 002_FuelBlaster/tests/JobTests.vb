@@ -1,11 +1,11 @@
 Imports System.IO
 Imports Xunit
 
-''' <summary>One test a job, F1 to F8, through the form's own handlers and routines.</summary>
+''' <summary>One test a job, through the form's own handlers and routines.</summary>
 Public Class JobTests
 
     <Fact>
-    Public Sub F1_StartCopiesTheTemplateWritesTheConfigAndSelectsStepOne()
+    Public Sub StartCopiesTheTemplateWritesTheConfigAndSelectsStepOne()
         Start()
         Assert.True(File.Exists(Path.Combine(Folder, "FuelData.sdf")))
         Dim Lines() As String = File.ReadAllLines(Path.Combine(Folder, "config.cfg"))
@@ -19,7 +19,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub F2_ShowListsTheEntriesScrollsExportsAndDeletes()
+    Public Sub ShowListsTheEntriesScrollsExportsAndDeletes()
         Start()
         AddFuelData(450, 36, 57.56, 1.599)
         AddFuelData(550, 44, 70.36, 1.6)
@@ -53,7 +53,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub F3_AddStepsTheValuesAndStoresTheEntry()
+    Public Sub AddStepsTheValuesAndStoresTheEntry()
         Start()
         Click(Form.btnStep10)
         Assert.False(Form.btnStep10.Enabled)
@@ -76,7 +76,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub F4_AboutShowsTheVersion()
+    Public Sub AboutShowsTheVersion()
         Start()
         Click(Form.btnMenuExit)
         Assert.Equal(2, Form.tabControl.SelectedIndex)
@@ -84,7 +84,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub F5_SettingsAreSavedAndReadAtTheNextStart()
+    Public Sub SettingsAreSavedAndReadAtTheNextStart()
         Start()
         Form.txtCurrency.Text = "CHF"
         Form.txtMetrics.Text = "mi"
@@ -99,7 +99,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub F6_InfoShowsTheStatsAndFramesTheHoveredRow()
+    Public Sub InfoShowsTheStatsAndFramesTheHoveredRow()
         Start()
         AddFuelData(450, 36, 57.56, 1.599)
         AddFuelData(550, 44, 70.36, 1.6)
@@ -120,7 +120,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub F7_GraphDrawsTheChosenSeries()
+    Public Sub GraphDrawsTheChosenSeries()
         Start()
         AddFuelData(450, 36, 57.56, 1.599)
         AddFuelData(550, 44, 70.36, 1.6)
@@ -136,7 +136,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub F8_ImportBoxesKeepNumbersAndTheButtonsWork()
+    Public Sub ImportBoxesKeepNumbersAndTheButtonsWork()
         Start()
         AddFuelData(450, 36, 57.56, 1.599)
         Form.txtFuelAmount.AppendText("12")
